@@ -217,7 +217,7 @@ Module UsbModule
 
     ' コンフィグの設定
     ' 引数
-    '   baud        ボーレートの指定
+    '   baudrate    ボーレートの指定
     '   parity      パリティビットの指定
     '                   PARITY_NONE  パリティ無し
     '                   PARITY_ODD   奇数パリティ
@@ -230,11 +230,11 @@ Module UsbModule
     '   stopbits    ストップビットの指定
     '                   STOP_1 1Bit
     '                   STOP_2 2Bit
-    Public Function Usb_SetConfig(ByVal baud As enumUSB_CONFIG_BAUDRATE, _
+    Public Function Usb_SetConfig(ByVal baudrate As enumUSB_CONFIG_BAUDRATE, _
                                   ByVal parity As enumUSB_CONFIG_PARITY, _
                                   ByVal databits As enumUSB_CONFIG_DATA_BITS, _
                                   ByVal stopbits As enumUSB_CONFIG_STOP_BITS) As Integer
-        Usb_SetConfig = Usb.SetConfig(baud, parity, databits, stopbits)
+        Usb_SetConfig = Usb.SetConfig(baudrate, parity, databits, stopbits)
     End Function
 
     ' デバイスのクローズ
