@@ -325,7 +325,7 @@ Public Class FrmMain
                         ' A valid RID reply splits into exactly 7 fields, and the last one starts
                         ' with "BELVONIA". Anything else is rejected as an info error.
                         If UBound(sData) = 6 Then
-                            If Trim(sData(6).Substring(0, 3)) = "BELVONIA" Then
+                            If Trim(sData(6).Substring(0, 8)) = "BELVONIA" Then
                                 ' Only Case Else exists, so every status digit is accepted. CInt
                                 ' still requires that character to be numeric.
                                 Select Case CInt(sData(0).Substring(1, 1))

@@ -172,9 +172,9 @@ Module modConst
     ''' Together with SOH above, these are the ASCII control codes STX, ETX, EOT, ACK and NAK. NAK
     ''' is 21 decimal.
     ''' </summary>
-    Public Const STX As Short = &H2S 'Start
-    Public Const ETX As Short = &H3S
-    Public Const EOT As Short = &H4S
+    Public Const STX As Char = ChrW(&H2) 'Start
+    Public Const ETX As Char = ChrW(&H3)
+    Public Const EOT As Char = ChrW(&H4)
 
     Public Const ACK As Short = &H6S
     Public Const NAK As Short = &H15S
