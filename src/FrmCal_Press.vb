@@ -1504,7 +1504,7 @@ Public Class FrmCal_Press
                     End Try
 
                 Case System.Windows.Forms.DialogResult.Cancel   'キャンセルボタンがクリックされたとき
-                    ret = 9         'ユーザーキャンセル
+                    ret = 2         'ユーザーキャンセル
 
             End Select
         End With
