@@ -40,8 +40,8 @@ Friend Class Belvonia
     Private ReadOnly Line As New Stopwatch
 
     Public BaudRate As Integer = 9600
-    '圧力調整モード
-    Private Adjusting As Boolean
+    '圧力調整モード（電源の入った本体はUSBを閉じても保つ）
+    Public Shared Adjusting As Boolean
 
     Public Sub New(ByVal fileName As String)
         MemoryFile = fileName
