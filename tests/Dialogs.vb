@@ -4,7 +4,7 @@ Imports System.Reflection
 ''' Answers the program's modal windows from inside their modal loops (../shared/NOTES.md): a
 ''' timer looks through the open forms, answers message boxes from Replies (else OK, or Yes where
 ''' there is no OK), hands every other modal form to OnDialog, and runs the actions given to After
-''' when they fall due.
+''' and Once when they fall due.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
@@ -57,17 +57,11 @@ Friend Class Dialogs
     End Sub
 
     Private Shared Function Field(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
-    End Function
-
-    ''' <summary>The control of that type whose Text is text, in form and its children.</summary>
-    Public Shared Function Find(Of T As Control)(ByVal parent As Control, Optional ByVal text As String = Nothing) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T AndAlso (text Is Nothing OrElse c.Text = text) Then Return CType(c, T)
-            Dim inner As T = Find(Of T)(c, text)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
+        Dim type As Type = target.GetType()
+        Do Until type.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic) IsNot Nothing
+            type = type.BaseType
+        Loop
+        Return type.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function
 
     ''' <summary>Raises Click on a control that has no PerformClick, such as a Label.</summary>
@@ -75,15 +69,21 @@ Friend Class Dialogs
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Answers a file dialog's form with a file name (Save) or cancels it (Nothing).</summary>
+    ''' <summary>Answers a file dialog's form with a file name, or cancels it for Nothing.</summary>
     Public Shared Sub AnswerFileDialog(ByVal f As Form, ByVal fileName As String)
+        Dim dialog As Object = Field(f, "owner")
         If fileName Is Nothing Then
-            f.DialogResult = DialogResult.Cancel
+            CType(Field(dialog, "cancelButton"), Button).PerformClick()
         Else
-            Find(Of ComboBox)(f).Text = fileName
-            Find(Of Button)(f, "Save").PerformClick()
+            CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = fileName
+            CType(Field(dialog, "openSaveButton"), Button).PerformClick()
         End If
     End Sub
+
+    ''' <summary>Whether f is the form of a file dialog.</summary>
+    Public Shared Function IsFileDialog(ByVal f As Form) As Boolean
+        Return f.GetType().Name = "DialogForm"
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Clock.Stop()
