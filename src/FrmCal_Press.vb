@@ -84,8 +84,9 @@ Public Class FrmCal_Press
     <System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
      Public Shared Property DefInstance() As FrmCal_Press
         Get
-            ' A disposed instance is replaced, and OK and Cancel both dispose the form, so each
-            ' access after closing gets a fresh form with a new sampling state.
+            ' A disposed instance is replaced, and OK and Cancel close the form, which the main
+            ' window then disposes, so each access after closing gets a fresh form with a new
+            ' sampling state.
             If m_vb6FormDefInstance Is Nothing OrElse m_vb6FormDefInstance.IsDisposed Then
                 m_InitializingDefInstance = True
                 m_vb6FormDefInstance = New FrmCal_Press()
@@ -667,7 +668,7 @@ Public Class FrmCal_Press
     Private Sub BtnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOK.Click
         Update_OperatorInfo()
         ' Operator details are saved only here; coefficients reach the device only through Set.
-        Me.Dispose()
+        Me.Close()
     End Sub
 
 #End Region
@@ -709,7 +710,7 @@ Public Class FrmCal_Press
                 End If
             End If
 
-            Me.Dispose()
+            Me.Close()
         End If
     End Sub
 #End Region
