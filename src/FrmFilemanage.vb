@@ -30,14 +30,22 @@ Public Class FrmFilemanage
         Return System.IO.Path.Combine(DataSaveFolder, LstDataFile.SelectedItem.ToString)
     End Function
 
+    ''' <summary>
+    ''' 選択されているデータファイルを読み込む。読めなければエラーを表示してFalseを返す
+    ''' </summary>
+    Private Function Load_SelectedFile() As Boolean
+        If Get_LogData(SelectedFilePath()) <> 0 Then
+            DispMessage_Error_LogData()
+            Return False
+        End If
+        LogFileInfo.FileName = LstDataFile.SelectedItem.ToString
+        Return True
+    End Function
+
     Private Sub BtnOpen_Click(sender As System.Object, e As System.EventArgs) Handles BtnOpen.Click
         If LstDataFile.SelectedIndex < 0 Then Exit Sub
 
-        If Get_LogData(SelectedFilePath()) <> 0 Then
-            DispMessage_Error_LogData()
-            Exit Sub
-        End If
-        LogFileInfo.FileName = LstDataFile.SelectedItem.ToString
+        If Not Load_SelectedFile() Then Exit Sub
 
         GraphParentForm = UserDefine.enumFORM.FORM_FILE_MANAGE
         FrmLogData.ShowDialog()
@@ -59,11 +67,7 @@ Public Class FrmFilemanage
 
         If LstDataFile.SelectedIndex < 0 Then Exit Sub
 
-        If Get_LogData(SelectedFilePath()) <> 0 Then
-            DispMessage_Error_LogData()
-            Exit Sub
-        End If
-        LogFileInfo.FileName = LstDataFile.SelectedItem.ToString
+        If Not Load_SelectedFile() Then Exit Sub
 
         If Not System.IO.Directory.Exists(CSV_SAVE_FOLDER) Then
             MkDir(CSV_SAVE_FOLDER)

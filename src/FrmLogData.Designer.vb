@@ -213,6 +213,7 @@ Partial Class FrmLogData
         '
         Me.DgvLogData.AllowUserToAddRows = False
         Me.DgvLogData.AllowUserToDeleteRows = False
+        Me.DgvLogData.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.DgvLogData.Location = New System.Drawing.Point(318, 18)
         Me.DgvLogData.Name = "DgvLogData"
         Me.DgvLogData.ReadOnly = True
