@@ -80,6 +80,28 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub WhileLoggingClockEraseAndDownloadAreRefused()
+        WriteDevice(logging:=1)
+        Dim main As FrmMain = StartMain()
+        main.BtnGetInfo.PerformClick()
+        Dim before As String = File.ReadAllText(DeviceFile)
+        Dim opened As Form = Nothing
+        Ui.OnDialog = Sub(f) opened = f
+        Ui.Messages.Clear()
+
+        main.BtnSetClock.PerformClick()
+        Ui.Replies.Enqueue(DialogResult.Yes)
+        main.BtnLogErase.PerformClick()
+        Dialogs.Click(main.LblLogFileNo_1)
+        main.BtnGetLogData.PerformClick()
+
+        Assert.Equal({"ロギング中のため、時刻設定できません。", "ロギング中のため、消去できません。", "ロギング中のため、ログデータを取得できません。"},
+                     Ui.Messages.Where(Function(m) m.StartsWith("ロギング中")).Select(Function(m) m.Split(ChrW(13))(0)))
+        Assert.Equal(before, File.ReadAllText(DeviceFile))
+        Assert.Null(opened)
+    End Sub
+
+    <Fact>
     Public Sub SetClockBringsTheLoggerToThePcTime()
         WriteDevice()
         File.WriteAllText(DeviceFile, File.ReadAllText(DeviceFile).Replace("clock=0", "clock=-86400"))

@@ -15,7 +15,8 @@ Public Class MainWindowTests
                                                      main.Close()
                                                  End Sub)
 
-        Global.GALBEDEX.My.MyProject.Application.Run({})
+        ' As the compiler's Sub Main does, with the process's own arguments.
+        Global.GALBEDEX.My.MyProject.Application.Run(Environment.GetCommandLineArgs().Skip(1).ToArray())
 
         Assert.Equal({"レジストリがありません。", "レジストリを既定値で作成しました。"},
                      Ui.Messages.Take(2).Select(Function(m) m.Split(ChrW(13))(0)))
@@ -31,10 +32,17 @@ Public Class MainWindowTests
     Public Sub StartWithStoredIntervalShowsNoMessage()
         SaveSetting("GALBEDEX", "SYSTEM", "Version", "0.01")
         SaveSetting("GALBEDEX", "SYSTEM", "LogInterval", "60")
+        Dim opened As Form = Nothing
+        Ui.OnDialog = Sub(f)
+                          opened = f
+                          f.Close()
+                      End Sub
 
         Dim main As FrmMain = StartMain()
 
         Assert.Empty(Ui.Messages)
+        ' The runner gives the process arguments, and with an argument the file manager opens at start.
+        Assert.IsType(Of FrmFilemanage)(opened)
         Assert.Equal("60", main.CboLogInterval.Text)
     End Sub
 

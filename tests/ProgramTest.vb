@@ -49,6 +49,7 @@ Public MustInherit Class ProgramTest
         Ui.Dispose()
         Global.GALBEDEX.My.MyProject.Forms.FrmMain = Nothing
         UsbModule.Usb_DeviceClose()
+        Directory.Delete(Work, True)
     End Sub
 
 End Class
