@@ -37,6 +37,8 @@ Friend Class Belvonia
     '送信中の応答（Taken文字まで読まれた）
     Private Outgoing As String = ""
     Private Taken As Integer
+    '回線が空いた時点で既に届いていた文字数
+    Private Waiting As Integer
     Private ReadOnly Line As New Stopwatch
 
     Public BaudRate As Integer = 9600
@@ -98,7 +100,7 @@ Friend Class Belvonia
     End Function
 
     Public Sub Purge(ByVal rx As Boolean, ByVal tx As Boolean)
-        If rx Then Outgoing = "" : Taken = 0
+        If rx Then Outgoing = "" : Taken = 0 : Waiting = 0
         If tx Then Incoming.Clear()
     End Sub
 
@@ -109,6 +111,7 @@ Friend Class Belvonia
                 ' NAK: what is still queued is dropped.
                 Outgoing = ""
                 Taken = 0
+                Waiting = 0
             ElseIf c = ChrW(&H4) Then
                 Dim frame As String = Incoming.ToString()
                 Incoming.Clear()
@@ -122,15 +125,17 @@ Friend Class Belvonia
     Private Sub Answer(ByVal body As String)
         ' A new answer follows the unread rest of the previous one on the line.
         If Arrived() >= Outgoing.Length Then
+            ' The line was idle: what is unread stays readable, and the new answer starts now.
             Outgoing = Outgoing.Substring(Taken)
             Taken = 0
+            Waiting = Outgoing.Length
             Line.Restart()
         End If
         Outgoing &= ChrW(&H2) & body & ChrW(&H3) & Bcc(body) & ChrW(&H4)
     End Sub
 
     Private Function Arrived() As Integer
-        Return CInt(Math.Min(Outgoing.Length, Math.Floor(Line.Elapsed.TotalSeconds * BaudRate / 10)))
+        Return CInt(Math.Min(Outgoing.Length, Waiting + Math.Floor(Line.Elapsed.TotalSeconds * BaudRate / 10)))
     End Function
 
     Public Function Readable() As Integer
