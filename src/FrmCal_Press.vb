@@ -1451,7 +1451,8 @@ Public Class FrmCal_Press
     End Sub
 
     ''' <summary>
-    ''' Returns 0 when the file is written and 1 when the write throws.
+    ''' Returns 0 when the file is written, 1 when the write throws and 2 when the dialog is
+    ''' cancelled.
     ''' </summary>
     Private Function FileResult_DataSave(ByVal InitFileName As String) As Integer
         Dim ret As Integer
