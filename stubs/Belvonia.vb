@@ -107,12 +107,12 @@ Friend Class Belvonia
     Public Sub Write(ByVal data() As Byte, ByVal count As Integer)
         For i As Integer = 0 To count - 1
             Dim c As Char = ChrW(data(i))
-            If c = ChrW(&H15) Then
+            If c = ChrW(NAK) Then
                 ' NAK: what is still queued is dropped.
                 Outgoing = ""
                 Taken = 0
                 Waiting = 0
-            ElseIf c = ChrW(&H4) Then
+            ElseIf c = EOT Then
                 Dim frame As String = Incoming.ToString()
                 Incoming.Clear()
                 Answer(Execute(frame))
@@ -131,7 +131,7 @@ Friend Class Belvonia
             Waiting = Outgoing.Length
             Line.Restart()
         End If
-        Outgoing &= ChrW(&H2) & body & ChrW(&H3) & Bcc(body) & ChrW(&H4)
+        Outgoing &= STX & body & ETX & Bcc(body) & EOT
     End Sub
 
     Private Function Arrived() As Integer
@@ -153,8 +153,8 @@ Friend Class Belvonia
 
     ''' <summary>コマンド1フレームを実行し、応答の本文を返す</summary>
     Private Function Execute(ByVal frame As String) As String
-        Dim sta As Integer = frame.IndexOf(ChrW(&H2))
-        Dim eta As Integer = frame.IndexOf(ChrW(&H3))
+        Dim sta As Integer = frame.IndexOf(STX)
+        Dim eta As Integer = frame.IndexOf(ETX)
         If sta < 0 OrElse eta < sta OrElse frame.Length <> eta + 3 Then Return STATUS_FORMAT
         Dim command As String = frame.Substring(sta + 1, eta - sta - 1)
         If frame.Substring(eta + 1, 2) <> Bcc(command) Then Return STATUS_FORMAT
