@@ -1470,16 +1470,13 @@ Public Class FrmCal_Press
                     Dim FileName As String
 
                     Dim dirName As String
-                    Dim dir As String()
-                    Dim i, fnum As Integer
+                    Dim fnum As Integer
 
                     FileName = DlgFileSave.FileName
 
-                    ' The path is split on backslashes. The last part is shown as the file name.
-                    ' The rest, each part followed by a backslash, becomes the next initial
-                    ' folder, saved only after the write succeeds.
-                    dir = FileName.Split("\"c)
-                    dirName = dir(dir.GetUpperBound(0))
+                    ' The file name alone is shown in the results. Its folder becomes the next
+                    ' initial folder, saved only after the write succeeds.
+                    dirName = System.IO.Path.GetFileName(FileName)
 
                     CalResult_Insert("ﾌｧｲﾙ名," & dirName)
 
@@ -1492,10 +1489,7 @@ Public Class FrmCal_Press
                         PrintLine(fnum, FileSaveData)
                         FileClose(fnum)
 
-                        DataSaveFolder = ""
-                        For i = 0 To dir.GetUpperBound(0) - 1
-                            DataSaveFolder = DataSaveFolder & dir(i) & "\"
-                        Next
+                        DataSaveFolder = System.IO.Path.GetDirectoryName(FileName)
                         Reg_Save_DataSaveFolder()
 
                         ret = 0         '保存正常

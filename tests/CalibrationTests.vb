@@ -207,6 +207,7 @@ Public Class CalibrationTests
                       cal.BtnCal.PerformClick()
                       cal.BtnFileSave.PerformClick()
                   End Sub, fileName:=saved)
+        Dim folders() As String = {modData.DataSaveFolder, GetSetting("GALBEDEX", "SYSTEM", "DataSaveFolder")}
         Calibrate(Sub(cal)
                       EnterPoints(cal, {"0", "100"}, {"2", "98"})
                       cal.BtnCal.PerformClick()
@@ -218,6 +219,7 @@ Public Class CalibrationTests
         Dim lines() As String = File.ReadAllLines(saved, System.Text.Encoding.Default)
         Assert.Equal({"基準圧力[Pa],差圧測定値[Pa]", "0.0,2.0", "100.0,98.0"}, lines.SkipWhile(Function(l) l <> "基準圧力[Pa],差圧測定値[Pa]").Take(3))
         Assert.Contains("P1,100.0Pa", lines)
+        Assert.Equal({Work, Work}, folders)
     End Sub
 
     <Fact>
