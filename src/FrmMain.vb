@@ -200,6 +200,7 @@ Public Class FrmMain
 
         Else
 
+            RetryCount = 0
             Do
                 System.Windows.Forms.Application.DoEvents()
                 sRes = ""
@@ -220,9 +221,9 @@ Public Class FrmMain
                         End Select
                         Exit Do
 
-                    Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
+                    Case Else
                         '@@@id=102_2014-0910
-                        'USBコマンドタイムアウトエラーの場合はリトライ
+                        'USBコマンドタイムアウト・通信エラーの場合はリトライ
                         RetryCount += 1
                         If RetryCount >= 3 Then
                             DispMessage_Error_NoResponse()
@@ -310,6 +311,7 @@ Public Class FrmMain
             '=VER
             '   ソフトバージョン確認コマンド
 
+            RetryCount = 0
             Do
                 System.Windows.Forms.Application.DoEvents()
                 sRes = ""
@@ -353,7 +355,7 @@ Public Class FrmMain
 
                         End If
 
-                    Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
+                    Case Else
                         RetryCount += 1
                         If RetryCount >= 3 Then
                             DispMessage_Error_NoResponse()
@@ -375,6 +377,7 @@ Public Class FrmMain
             Dim m As Integer
             Dim n As Integer
 
+            RetryCount = 0
             Do
                 System.Windows.Forms.Application.DoEvents()
                 sRes = ""
@@ -403,7 +406,7 @@ Public Class FrmMain
                                 PsInfo.Clock = New Date(i, j, k, l, m, n).ToString("yyyy/MM/dd HH:mm:ss")
                         End Select
 
-                    Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
+                    Case Else
                         RetryCount += 1
                         If RetryCount >= 3 Then
                             DispMessage_Error_NoResponse()
@@ -421,7 +424,7 @@ Public Class FrmMain
                 '   ログファイル情報取得コマンド
                 With PsInfo
                     For LogFileNo As Integer = 1 To .LogFileCount
-                        ' Each file gets its own three timeout retries.
+                        ' Each file gets its own three retries.
                         RetryCount = 0
 
                         Do
@@ -461,10 +464,10 @@ Public Class FrmMain
                                     End With
 
 
-                                Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
+                                Case Else
                                     RetryCount += 1
                                     If RetryCount >= 3 Then
-                                        ' After three timeouts the file is skipped without a
+                                        ' After three failed tries the file is skipped without a
                                         ' message and keeps its previous values.
                                         Exit Do
                                     End If
@@ -546,6 +549,7 @@ Public Class FrmMain
             '=ELF
             '   ログファイル消去コマンド
 
+            RetryCount = 0
             Do
                 System.Windows.Forms.Application.DoEvents()
                 sRes = ""
@@ -566,9 +570,9 @@ Public Class FrmMain
                         End Select
                         Exit Do
 
-                    Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
+                    Case Else
                         '@@@id=102_2014-0910
-                        'USBコマンドタイムアウトエラーの場合はリトライ
+                        'USBコマンドタイムアウト・通信エラーの場合はリトライ
                         RetryCount += 1
                         If RetryCount >= 3 Then
                             DispMessage_Error_NoResponse()
@@ -636,6 +640,7 @@ Public Class FrmMain
 
         Else
 
+            RetryCount = 0
             Do
                 System.Windows.Forms.Application.DoEvents()
                 sRes = ""
@@ -656,9 +661,9 @@ Public Class FrmMain
 
                         Exit Do
 
-                    Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
+                    Case Else
                         '@@@id=102_2014-0910
-                        'USBコマンドタイムアウトエラーの場合はリトライ
+                        'USBコマンドタイムアウト・通信エラーの場合はリトライ
                         RetryCount += 1
                         If RetryCount >= 3 Then
                             DispMessage_Error_NoResponse()
@@ -670,6 +675,7 @@ Public Class FrmMain
             Loop While (iRes <> EnumCOMM_RESPONSE.COMM_RES_OK)
 
             ' The clock is read back after writing so the display shows the device's actual time.
+            RetryCount = 0
             Do
                 System.Windows.Forms.Application.DoEvents()
                 sRes = ""
@@ -703,7 +709,7 @@ Public Class FrmMain
 
                         PsInfo.Clock = New Date(i, j, k, l, m, n).ToString("yyyy/MM/dd HH:mm:ss")
 
-                    Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
+                    Case Else
                         RetryCount += 1
                         If RetryCount >= 3 Then
                             DispMessage_Error_NoResponse()

@@ -4,7 +4,8 @@ Option Explicit On
 ''' Stand-in for FTDI's D2XX driver (FTD2XX.DLL, a Windows DLL that can't be had here), with only
 ''' the calls that UsbModule and ClsUsb make. One USB serial converter, described "COMM-01", is
 ''' attached while the file named by the environment variable BELVONIA_DEVICE exists; behind it
-''' stands the BELVONIA-1 logger of Belvonia.vb.
+''' stands the BELVONIA-1 logger of Belvonia.vb. Pulled while open (the file removed), its writes and
+''' reads fail with FT_IO_ERROR.
 ''' </summary>
 Module FTD2XX
 
@@ -112,6 +113,7 @@ Module FTD2XX
 
     Public Function FT_Write(ByVal lngHandle As Integer, ByVal lpszBuffer() As Byte, ByVal lngBufferSize As Integer, ByRef lngBytesWritten As Integer) As FT_RESULT_t
         If Not Opened(lngHandle) Then Return FT_RESULT_t.FT_INVALID_HANDLE
+        If Not DeviceAttached() Then Return FT_RESULT_t.FT_IO_ERROR
         Device.Write(lpszBuffer, lngBufferSize)
         lngBytesWritten = lngBufferSize
         Return FT_RESULT_t.FT_OK
@@ -119,6 +121,7 @@ Module FTD2XX
 
     Public Function FT_GetQueueStatus(ByVal lngHandle As Integer, ByRef lngRxBytes As Integer) As FT_RESULT_t
         If Not Opened(lngHandle) Then Return FT_RESULT_t.FT_INVALID_HANDLE
+        If Not DeviceAttached() Then Return FT_RESULT_t.FT_IO_ERROR
         lngRxBytes = Device.Readable()
         Return FT_RESULT_t.FT_OK
     End Function

@@ -115,6 +115,13 @@ Public Class DeviceTests
         Assert.Equal("時刻を合わせました。", Ui.Messages.Single())
         Assert.InRange((Date.Parse(main.LblClock.Text) - Now).TotalSeconds, -3, 3)
         Assert.InRange(CInt(DeviceValue("clock")), -2, 2)
+
+        ' The converter pulled after the clock is set: reading it back fails and gives up after three tries.
+        Ui.Messages.Clear()
+        Ui.Once(Function() Ui.Messages.Count > 0, Sub() File.Delete(DeviceFile))
+        Ui.After(3000, Sub() WriteDevice())
+        main.BtnSetClock.PerformClick()
+        Assert.StartsWith("応答がありませんでした。", Ui.Messages.Last())
     End Sub
 
     <Fact>
