@@ -477,7 +477,7 @@ Public Class FrmCal_Press
         Dim i As Integer
         Dim point_cnt As Integer
         Dim work As Single
-        Dim point As Integer
+        Dim point As Single
         Dim dat As String
 
         ' Line type n uses n + 2 points and n + 1 segments. 直線 (0) uses points 1 and 2; 4点折れ線 (4)
@@ -510,10 +510,10 @@ Public Class FrmCal_Press
 
 
             'stdpressの単調増加チェック
-            point = CInt(CSng(TxtStdPress(1).Text))
+            point = Press_Std(1)
             For i = 2 To point_cnt
-                If (point < CSng(TxtStdPress(i).Text)) Then
-                    point = CInt(CSng(TxtStdPress(i).Text))
+                If (point < Press_Std(i)) Then
+                    point = Press_Std(i)
                 Else
                     DispMessage_Error_MultiPoint_StdPress_Setting()
                     Exit Sub    'stdpress設定チェックNG
@@ -1495,6 +1495,7 @@ Public Class FrmCal_Press
                         ret = 0         '保存正常
 
                     Catch ex As Exception
+                        FileClose(fnum)
                         ret = 1         '保存エラー
 
                     End Try

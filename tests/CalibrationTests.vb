@@ -192,11 +192,20 @@ Public Class CalibrationTests
                       EnterPoints(cal, {"50", "0"}, {"50", "2"})
                       cal.BtnCal.PerformClick()
                       results.Add(cal.TxtPressCoefs.Text)
+                      ' A smaller reference within the same whole number, then a third row left blank.
+                      EnterPoints(cal, {"10.4", "10.2"}, {"2", "98"})
+                      cal.BtnCal.PerformClick()
+                      EnterPoints(cal, {"0", "50"}, {"2", "50"})
+                      cal.CboLineType.SelectedIndex = 1
+                      Type(Row(cal, "TxtPress", 3), "96", cal.TxtMemo)
+                      cal.BtnCal.PerformClick()
+                      results.Add(cal.TxtPressCoefs.Text)
                   End Sub)
 
-        Assert.Equal({"サンプリングを行なっていないポイントがあります。", "基準圧力が正順に設定されていません。"},
+        Assert.Equal({"サンプリングを行なっていないポイントがあります。", "基準圧力が正順に設定されていません。",
+                      "基準圧力が正順に設定されていません。", "基準圧力が正順に設定されていません。"},
                      Ui.Messages.Skip(1).Select(Function(m) m.Split(ChrW(13))(0)))
-        Assert.Equal({""}, results)
+        Assert.Equal({"", ""}, results)
     End Sub
 
     <Fact>
