@@ -79,7 +79,7 @@ Module modGauss
         ' A pivot whose absolute value is below 1e-7 marks the system as singular. The function
         ' then returns False and leaves dResults unchanged.
         small = 0.0000001
-        For i = 1 To nji
+        For i = 1 To nji + 1
             If (flag = 1) Then
                 big = System.Math.Abs(a(i, i))
                 k = i
