@@ -83,7 +83,7 @@ Module modLogDataFile
             data_count = -1
             LogInterval = 0
             buf = File.ReadAllLines(FileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
-            buf(0).Replace("""", "")
+            buf(0) = buf(0).Replace("""", "")
             If buf(0) <> "GALBEDEX" Then
                 '  バージョンが■ではない
                 LogFileInfo.ConstructionName = ""
@@ -95,7 +95,7 @@ Module modLogDataFile
                 Ret = -1
             Else
                 For i = 1 To UBound(buf)
-                    buf(i).Replace("""", "")
+                    buf(i) = buf(i).Replace("""", "")
                     Lbuf = buf(i).Split(",")
                     Select Case Lbuf(0)
                         Case "保存ファイル名"
