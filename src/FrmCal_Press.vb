@@ -120,7 +120,6 @@ Public Class FrmCal_Press
         ' load.
         myFormLoadFlag = True
         mySampleStatus = EnumSampleStatus.mcSAMPLE_NONE
-        myFormLoadFlag = True
         myCalPressFlag = False
         Press_EditEnable = False
         Clear_SampleFinishFlag()            'サンプル完了フラグクリア
@@ -229,7 +228,6 @@ Public Class FrmCal_Press
     Private Sub TxtStdPress_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Dim TxtBox As TextBox = CType(sender, TextBox)
         Dim Index As Integer
-        Dim point_cnt As Integer
 
         splitdt = TxtBox.Name.Split("_"c)
         ' Controls are named "<prefix>_<n>" in the load loop, and the number after the only
@@ -266,7 +264,6 @@ Public Class FrmCal_Press
     Private Sub TxtPress_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Dim TxtBox As TextBox = CType(sender, TextBox)
         Dim Index As Integer
-        Dim point_cnt As Integer
 
         splitdt = TxtBox.Name.Split("_"c)
         Index = CInt(splitdt(1))            'コントロールのインデックス
@@ -361,7 +358,6 @@ Public Class FrmCal_Press
     Private Sub BtnStartStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim BtnStartStop As Button = CType(sender, Button)
         Dim Index As Integer        'ボタンインデックス
-        Dim i As Integer
 
         'コントロールのインデックス
         splitdt = BtnStartStop.Name.Split("_"c)
@@ -1176,7 +1172,6 @@ Public Class FrmCal_Press
     Private Function MultiPoint_ManualSamplingProc(ByVal Index As Integer) As Boolean
         Dim ret As Boolean = True
         Dim i As Integer
-        Dim num As Integer
         Dim rcv_error As EnumCOMM_RESPONSE
         Dim press As Single
         Dim total As Single
@@ -1329,7 +1324,6 @@ Public Class FrmCal_Press
 
 #Region "ステータスバーコントロール表示処理"
     Private Sub MyDispMessage(ByVal MsgId As EnumMSGID)
-        Dim dMsg As String
 
         Select Case MsgId
             Case EnumMSGID.MSGID_BLANK          '空白
