@@ -31,7 +31,7 @@ Module Comm
         tmp = Send_RID()        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_RID = tmp
@@ -43,7 +43,7 @@ Module Comm
         tmp = CType(Send_RLF(Index), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_RLF = tmp
@@ -55,7 +55,7 @@ Module Comm
         tmp = CType(Send_ELF(), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 10000)
+            tmp = GetReceiveData(rdt, COMM_LOG_ERASE_TIMEOUT)
         End If
 
         Comm_ELF = tmp
@@ -67,7 +67,7 @@ Module Comm
         tmp = CType(Send_RLG(LogFileNo), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 3000)
+            tmp = GetReceiveData(rdt, COMM_LOG_DATA_RECEIVE_TIMEOUT)
         End If
 
         Comm_RLG = tmp
@@ -79,7 +79,7 @@ Module Comm
         tmp = CType(Send_RCL(), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_RCL = tmp
@@ -103,7 +103,7 @@ Module Comm
         tmp = Send_WST(interval, judge, sw)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_WST = tmp
@@ -115,7 +115,7 @@ Module Comm
         tmp = CType(Send_OCP(mode), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_OCP = tmp
@@ -126,7 +126,7 @@ Module Comm
         tmp = CType(Send_ZOF(), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_ZOF = tmp
@@ -137,7 +137,7 @@ Module Comm
         tmp = CType(Send_PCI(), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_PCI = tmp
@@ -149,7 +149,7 @@ Module Comm
         tmp = CType(Send_RMP(), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_RMP = tmp
@@ -161,7 +161,7 @@ Module Comm
         tmp = CType(Send_RPC(), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_RPC = tmp
@@ -173,7 +173,7 @@ Module Comm
         tmp = CType(Send_WPC(type, coefs), EnumCOMM_RESPONSE)        'コマンド送信
         If tmp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             'レスポンス受信
-            tmp = GetReceiveData(rdt, 500)
+            tmp = GetReceiveData(rdt, COMM_RECEIVEDATA_TIMEOUT)
         End If
 
         Comm_WPC = tmp

@@ -832,9 +832,8 @@ Public Class FrmCal_Press
         '
         If resp = EnumCOMM_RESPONSE.COMM_RES_OK Then
             Dim rcv_dat As String = ""
-            Dim timeout As Integer = 1000
 
-            resp = Comm.GetReceiveData(rcv_dat, timeout)
+            resp = Comm.GetReceiveData(rcv_dat, COMM_DATASAVE_RESPONSE_TIMEOUT)
             If resp = EnumCOMM_RESPONSE.COMM_RES_OK Then
                 If Not rcv_dat = "" Then
                     ' The second character of the reply is converted directly to an
