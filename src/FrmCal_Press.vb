@@ -684,7 +684,7 @@ Public Class FrmCal_Press
                     myCalPressFlag = False
 
                 Else
-                    If Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01") <> 0 Then
+                    If Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME) <> 0 Then
                         myCalPressFlag = False
 
                     Else
@@ -756,7 +756,7 @@ Public Class FrmCal_Press
             Exit Function
         End If
 
-        err = Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01")
+        err = Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME)
         If err <> 0 Then
             err = 0
             Set_PressCoefs = err
@@ -795,7 +795,7 @@ Public Class FrmCal_Press
                     RetryCount += 1
                     ' At most three timeouts are tolerated. Otherwise the loop ends on the first
                     ' non-timeout reply, so an EEPROM error is not retried.
-                    If RetryCount >= 3 Then Exit Do
+                    If RetryCount >= RETRY_MAX Then Exit Do
 
                 Case Else
 
@@ -1043,7 +1043,7 @@ Public Class FrmCal_Press
                 DispMessage_Error_UsbDeviceNone()
 
             Else
-                If Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01") <> 0 Then
+                If Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME) <> 0 Then
                     DispMessage_Error_UsbDeviceNone()
 
                 Else
@@ -1193,7 +1193,7 @@ Public Class FrmCal_Press
             MyDispMessage(EnumMSGID.MSGID_ERROR_COMM)
             ret = False
 
-        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01") = 0 Then
+        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME) = 0 Then
             'ＵＳＢ通信設定
             If Usb_SetConfig(enumUSB_CONFIG_BAUDRATE.BAUD_38400, enumUSB_CONFIG_PARITY.PARITY_NONE, enumUSB_CONFIG_DATA_BITS.DATA_8, enumUSB_CONFIG_STOP_BITS.STOP_1) = 0 Then
                 '測定処理
@@ -1240,7 +1240,7 @@ Public Class FrmCal_Press
 
                             Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
                                 RetryCount += 1
-                                If RetryCount >= 3 Then Exit Do
+                                If RetryCount >= RETRY_MAX Then Exit Do
 
                             Case Else
                                 mySampleStatus = EnumSampleStatus.mcSAMPLE_ERROR_STOP

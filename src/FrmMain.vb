@@ -189,7 +189,7 @@ Public Class FrmMain
         If (Usb_GetDeviceCount() = 0) Then
             DispMessage_Error_UsbDeviceNone()
 
-        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01") <> 0 Then
+        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME) <> 0 Then
             DispMessage_Error_UsbDeviceNone()
 
         ElseIf Usb_SetConfig(baudrate:=enumUSB_CONFIG_BAUDRATE.BAUD_38400, _
@@ -225,7 +225,7 @@ Public Class FrmMain
                         '@@@id=102_2014-0910
                         'USBコマンドタイムアウト・通信エラーの場合はリトライ
                         RetryCount += 1
-                        If RetryCount >= 3 Then
+                        If RetryCount >= RETRY_MAX Then
                             DispMessage_Error_NoResponse()
                             Exit Do
                         End If
@@ -294,7 +294,7 @@ Public Class FrmMain
 
             DispMessage_Error_UsbDeviceNone()
 
-        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01") <> 0 Then
+        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME) <> 0 Then
 
             DispMessage_Error_UsbDeviceNone()
 
@@ -357,7 +357,7 @@ Public Class FrmMain
 
                     Case Else
                         RetryCount += 1
-                        If RetryCount >= 3 Then
+                        If RetryCount >= RETRY_MAX Then
                             DispMessage_Error_NoResponse()
                             Exit Do
                         End If
@@ -408,7 +408,7 @@ Public Class FrmMain
 
                     Case Else
                         RetryCount += 1
-                        If RetryCount >= 3 Then
+                        If RetryCount >= RETRY_MAX Then
                             DispMessage_Error_NoResponse()
                             Exit Do
                         End If
@@ -466,7 +466,7 @@ Public Class FrmMain
 
                                 Case Else
                                     RetryCount += 1
-                                    If RetryCount >= 3 Then
+                                    If RetryCount >= RETRY_MAX Then
                                         ' After three failed tries the file is skipped without a
                                         ' message and keeps its previous values.
                                         Exit Do
@@ -534,7 +534,7 @@ Public Class FrmMain
         If (Usb_GetDeviceCount() = 0) Then
             DispMessage_Error_UsbDeviceNone()
 
-        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01") <> 0 Then
+        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME) <> 0 Then
             DispMessage_Error_UsbDeviceNone()
 
         ElseIf Usb_SetConfig(baudrate:=enumUSB_CONFIG_BAUDRATE.BAUD_38400, _
@@ -574,7 +574,7 @@ Public Class FrmMain
                         '@@@id=102_2014-0910
                         'USBコマンドタイムアウト・通信エラーの場合はリトライ
                         RetryCount += 1
-                        If RetryCount >= 3 Then
+                        If RetryCount >= RETRY_MAX Then
                             DispMessage_Error_NoResponse()
                             Exit Do
                         End If
@@ -628,7 +628,7 @@ Public Class FrmMain
         If (Usb_GetDeviceCount() = 0) Then
             DispMessage_Error_UsbDeviceNone()
 
-        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01") <> 0 Then
+        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME) <> 0 Then
             DispMessage_Error_UsbDeviceNone()
 
         ElseIf Usb_SetConfig(baudrate:=enumUSB_CONFIG_BAUDRATE.BAUD_38400, _
@@ -665,7 +665,7 @@ Public Class FrmMain
                         '@@@id=102_2014-0910
                         'USBコマンドタイムアウト・通信エラーの場合はリトライ
                         RetryCount += 1
-                        If RetryCount >= 3 Then
+                        If RetryCount >= RETRY_MAX Then
                             DispMessage_Error_NoResponse()
                             Exit Do
                         End If
@@ -711,7 +711,7 @@ Public Class FrmMain
 
                     Case Else
                         RetryCount += 1
-                        If RetryCount >= 3 Then
+                        If RetryCount >= RETRY_MAX Then
                             DispMessage_Error_NoResponse()
                             Exit Do
                         End If
@@ -985,7 +985,7 @@ Public Class FrmMain
             DispMessage_Error_UsbDeviceNone()
             iRes = EnumCOMM_RESPONSE.COMM_RES_ERROR_NOTACCEPT
 
-        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, "COMM-01") <> 0 Then
+        ElseIf Usb_DeviceOpen(enumUSB_OPENTYPE.USB_OPEN_DESCRIPTION, USB_DEVICE_NAME) <> 0 Then
             DispMessage_Error_UsbDeviceNone()
             iRes = EnumCOMM_RESPONSE.COMM_RES_ERROR_NOTACCEPT
 
@@ -1124,9 +1124,9 @@ Public Class FrmMain
         Dim sData As String
         Dim iExistFlag As Integer
 
-        ' The 0x15 character is sent first. The receive loop below then reads until Usb.Receive
+        ' NAK is sent first. The receive loop below then reads until Usb.Receive
         ' reports nothing left, so leftover reply bytes are discarded before the port closes.
-        Usb.Send(ChrW(&H15))
+        Usb.Send(ChrW(NAK))
         CommCancelFlag = True
 
         LogDataGetFlag = False
