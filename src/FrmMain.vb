@@ -61,9 +61,9 @@ Public Class FrmMain
         ReDim PsInfo.LogFileInfo(10)
 
         ' Downloaded data uses this fixed folder, which is created at startup if missing.
-        If Not System.IO.Directory.Exists("C:\GALBEDEX\Data") Then
+        If Not System.IO.Directory.Exists(DATA_SAVE_FOLDER) Then
 
-            MkDir("C:\GALBEDEX\Data")
+            MkDir(DATA_SAVE_FOLDER)
 
         End If
 
@@ -327,7 +327,7 @@ Public Class FrmMain
                         ' A valid RID reply splits into exactly 7 fields, and the last one starts
                         ' with "BELVONIA". Anything else is rejected as an info error.
                         If UBound(sData) = 6 Then
-                            If Trim(sData(6).Substring(0, 8)) = "BELVONIA" Then
+                            If Trim(sData(6).Substring(0, 8)) = DEVICE_CHECK_CODE Then
                                 ' Only Case Else exists, so every status digit is accepted. CInt
                                 ' still requires that character to be numeric.
                                 Select Case CInt(sData(0).Substring(1, 1))
@@ -403,7 +403,7 @@ Public Class FrmMain
                                 n = CInt(sData(1).Substring(12, 2))
 
                                 ' The clock is stored as preformatted text for display.
-                                PsInfo.Clock = New Date(i, j, k, l, m, n).ToString("yyyy/MM/dd HH:mm:ss")
+                                PsInfo.Clock = New Date(i, j, k, l, m, n).ToString(CLOCK_DATETIME_FORMAT)
                         End Select
 
                     Case Else
@@ -707,7 +707,7 @@ Public Class FrmMain
                         m = CInt(sData(1).Substring(10, 2))
                         n = CInt(sData(1).Substring(12, 2))
 
-                        PsInfo.Clock = New Date(i, j, k, l, m, n).ToString("yyyy/MM/dd HH:mm:ss")
+                        PsInfo.Clock = New Date(i, j, k, l, m, n).ToString(CLOCK_DATETIME_FORMAT)
 
                     Case Else
                         RetryCount += 1
@@ -763,15 +763,15 @@ Public Class FrmMain
         ' still True.
         If LogDataGetFlag = True Then
             Call Get_LogData_UserStop()
-            BtnGetLogData.Text = "取得開始"
+            BtnGetLogData.Text = LABEL_GET_LOGDATA_START
 
         Else
-            BtnGetLogData.Text = "取得中止"
+            BtnGetLogData.Text = LABEL_GET_LOGDATA_STOP
             Select Case Get_LogData_Start()
                 Case EnumCOMM_RESPONSE.COMM_RES_OK
                     ' On success the buttons are re-enabled before the modal data form opens.
                     ' BtnSetClock and GrpSetup stay disabled until that form closes.
-                    BtnGetLogData.Text = "取得開始"
+                    BtnGetLogData.Text = LABEL_GET_LOGDATA_START
                     BtnExit.Enabled = True
                     BtnUsb.Enabled = True
                     BtnVersion.Enabled = True
@@ -784,7 +784,7 @@ Public Class FrmMain
                     FrmLogData.Dispose()
 
                 Case Else
-                    BtnGetLogData.Text = "取得開始"
+                    BtnGetLogData.Text = LABEL_GET_LOGDATA_START
             End Select
 
         End If
@@ -946,9 +946,9 @@ Public Class FrmMain
                 With .LogFileInfo(index - 1)
                     ' The start time is always shown. The end time is blanked when a file holds no
                     ' readings.
-                    LblStartDateTime(index).Text = .LogFileData.StartDateTime.ToString("yyyy年MM月dd日 HH時mm分ss秒")
+                    LblStartDateTime(index).Text = .LogFileData.StartDateTime.ToString(LOGFILE_DATETIME_FORMAT)
                     If (.LogFileData.LogDataCount > 0) Then
-                        LblEndDateTime(index).Text = .LogFileData.EndDateTime.ToString("yyyy年MM月dd日 HH時mm分ss秒")
+                        LblEndDateTime(index).Text = .LogFileData.EndDateTime.ToString(LOGFILE_DATETIME_FORMAT)
                     Else
                         LblEndDateTime(index).Text = ""
                     End If
@@ -1030,7 +1030,7 @@ Public Class FrmMain
                                 .Visible = False
                                 DispMessage_Error_GetLog()
 
-                                BtnGetLogData.Text = "取得開始"
+                                BtnGetLogData.Text = LABEL_GET_LOGDATA_START
                                 ' The device's own status replaces COMM_RES_OK, so the parsing
                                 ' step below is skipped and the caller sees a failure.
                                 iRes = CType(ilno, EnumCOMM_RESPONSE)
@@ -1042,7 +1042,7 @@ Public Class FrmMain
                         DispMessage_Error_CommTimeout()
 
                         Get_LogData_ErrorStop()
-                        BtnGetLogData.Text = "取得開始"
+                        BtnGetLogData.Text = LABEL_GET_LOGDATA_START
 
 
                     Case EnumCOMM_RESPONSE.COMM_RES_ERROR_NOTACCEPT
@@ -1051,13 +1051,13 @@ Public Class FrmMain
 
                         Get_LogData_ErrorStop()
 
-                        BtnGetLogData.Text = "取得開始"
+                        BtnGetLogData.Text = LABEL_GET_LOGDATA_START
 
 
                     Case Else
 
                         Get_LogData_ErrorStop()
-                        BtnGetLogData.Text = "取得開始"
+                        BtnGetLogData.Text = LABEL_GET_LOGDATA_START
 
                 End Select
 
@@ -1332,10 +1332,10 @@ Public Class FrmMain
         ' to switch it.
         Select Case BtnGetLogData.Text
 
-            Case "取得開始"
+            Case LABEL_GET_LOGDATA_START
                 BtnGetLogData.Image = My.Resources.imgStart
 
-            Case "取得中止"
+            Case LABEL_GET_LOGDATA_STOP
                 BtnGetLogData.Image = My.Resources.imgStop
 
         End Select
