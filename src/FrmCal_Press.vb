@@ -26,7 +26,7 @@ Public Class FrmCal_Press
     'サンプリングステータス
     Private mySampleStatus As EnumSampleStatus
     'サンプル完フラグ
-    Private mySampleFinishFlag(6) As Boolean
+    Private mySampleFinishFlag(MAX_POINT_PRESS) As Boolean
     '全てのポイントのサンプル完了フラグ
     Private TotalSampleFinishFlag As Boolean
     '測定カウント(現在の測定回数)
@@ -46,9 +46,9 @@ Public Class FrmCal_Press
     Private splitdt() As String
 
     '基準圧力
-    Private Press_Std(6) As Single
+    Private Press_Std(MAX_POINT_PRESS) As Single
     '測定圧力(サンプリングの結果)
-    Private Press_Ave(6) As Single
+    Private Press_Ave(MAX_POINT_PRESS) As Single
 
     '圧力補正係数(計算結果)
     Private PressCoefs(5) As PressCoefs_t
@@ -125,16 +125,16 @@ Public Class FrmCal_Press
         Clear_SampleFinishFlag()            'サンプル完了フラグクリア
 
         'ポイント毎のコントロールを作成
-        ReDim LblPointNo(6)
-        ReDim TxtStdPress(6)
-        ReDim TxtPress(6)
-        ReDim BtnStartStop(6)
+        ReDim LblPointNo(MAX_POINT_PRESS)
+        ReDim TxtStdPress(MAX_POINT_PRESS)
+        ReDim TxtPress(MAX_POINT_PRESS)
+        ReDim BtnStartStop(MAX_POINT_PRESS)
 
         offsetY = 0
         rowHeight = 19
 
         Me.SuspendLayout()
-        For i = 1 To 6
+        For i = 1 To MAX_POINT_PRESS
             'ポイントの表示NO
             LblPointNo(i) = New Label With {.Name = "lblPointNo_" & i.ToString(), _
                                             .Location = New System.Drawing.Point(0, offsetY + rowHeight * (i - 1)), _
@@ -160,7 +160,7 @@ Public Class FrmCal_Press
                                             .Location = New System.Drawing.Point(119, offsetY + rowHeight * (i - 1)), _
                                             .Size = pressSize, _
                                             .BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D, _
-                                            .TabIndex = i + 6, _
+                                            .TabIndex = i + MAX_POINT_PRESS, _
                                             .MaxLength = 10, _
                                             .Text = "", _
                                             .TextAlign = HorizontalAlignment.Right}
@@ -170,7 +170,7 @@ Public Class FrmCal_Press
             BtnStartStop(i) = New Button With {.Name = "BtnStartStop_" & i.ToString(), _
                                                .Location = New System.Drawing.Point(209, offsetY + rowHeight * (i - 1)), _
                                                .Size = buttonSize, _
-                                               .Text = "＞開始", _
+                                               .Text = STR_START_BTN, _
                                                .TextAlign = System.Drawing.ContentAlignment.MiddleCenter}
             AddHandler BtnStartStop(i).Click, AddressOf BtnStartStop_Click
         Next
@@ -182,7 +182,7 @@ Public Class FrmCal_Press
         Me.ResumeLayout()
 
         '差圧測定値は読み取り専用
-        For i = 1 To 6
+        For i = 1 To MAX_POINT_PRESS
             TxtPress(i).Text = ""
             TxtPress(i).ReadOnly = True
         Next
@@ -197,9 +197,9 @@ Public Class FrmCal_Press
 
         bound = CboLineType.SelectedIndex + 2
         For i = 1 To bound
-            TxtStdPress(i).Text = SetData.StdPress(i).ToString("0.0")
+            TxtStdPress(i).Text = SetData.StdPress(i).ToString(STDPRESS_FORMAT)
         Next
-        For i = bound + 1 To 6
+        For i = bound + 1 To MAX_POINT_PRESS
             TxtStdPress(i).Text = ""
         Next
     End Sub
@@ -254,7 +254,7 @@ Public Class FrmCal_Press
         Index = CInt(splitdt(1))            'コントロールのインデックス
 
         ' Runs only when Validating did not cancel; an entry of 12 is shown as 12.0.
-        TxtStdPress(Index).Text = Press_Std(Index).ToString("0.0")
+        TxtStdPress(Index).Text = Press_Std(Index).ToString(STDPRESS_FORMAT)
     End Sub
 
 #End Region
@@ -299,7 +299,7 @@ Public Class FrmCal_Press
             TxtPress(i).ReadOnly = False
             TxtPress(i).TabStop = True
         Next
-        For i = bound + 1 To 6
+        For i = bound + 1 To MAX_POINT_PRESS
             TxtPress(i).ReadOnly = True
             TxtPress(i).TabStop = False
         Next
@@ -327,7 +327,7 @@ Public Class FrmCal_Press
                 End If
                 BtnStartStop(i).Enabled = True
             Next
-            For i = bound + 1 To 6
+            For i = bound + 1 To MAX_POINT_PRESS
                 LblPointNo(i).BackColor = SystemColors.Control
                 LblPointNo(i).Enabled = False
                 TxtStdPress(i).Enabled = False
@@ -451,7 +451,7 @@ Public Class FrmCal_Press
         If DispMessage_Query_NewSampling() = MsgBoxResult.Yes Then
             Dim i As Integer
             Clear_SampleFinishFlag()            'サンプル完了フラグクリア
-            For i = 1 To 6
+            For i = 1 To MAX_POINT_PRESS
                 LblPointNo(i).BackColor = SystemColors.Control
                 TxtPress(i).Text = ""
             Next
@@ -517,7 +517,7 @@ Public Class FrmCal_Press
             Next
             ' Reached only when the check passes. All six reference values are stored, including
             ' those of unused points.
-            For i = 1 To 6
+            For i = 1 To MAX_POINT_PRESS
                 SetData.StdPress(i) = Press_Std(i)
             Next
             Reg_Save_StdPress()
@@ -533,8 +533,8 @@ Public Class FrmCal_Press
 
             'サンプル結果をファイル保存(測定データの蓄積)
             For i = 1 To point_cnt
-                dat = Press_Std(i).ToString("0.0")
-                dat = dat & "," & Press_Ave(i).ToString("0.0")
+                dat = Press_Std(i).ToString(STDPRESS_FORMAT)
+                dat = dat & "," & Press_Ave(i).ToString(PRESS_FORMAT)
                 FileSave_Add(dat)
             Next
             FileSave_Add("")
@@ -581,7 +581,7 @@ Public Class FrmCal_Press
                 dat = "b" & i.ToString & "," & PressCoefs(i).b.ToString
                 CalResult_Add(dat)
                 FileSave_Add(dat)
-                dat = "P" & i.ToString & "," & PressCoefs(i).Press.ToString("0.0") & "Pa"
+                dat = "P" & i.ToString & "," & PressCoefs(i).Press.ToString(PRESS_FORMAT) & "Pa"
                 CalResult_Add(dat)
                 FileSave_Add(dat)
             Next
@@ -908,7 +908,7 @@ Public Class FrmCal_Press
     Private Sub StartButton_AllDisable(ByVal index As Integer)
         Dim i As Integer
 
-        For i = 1 To 6
+        For i = 1 To MAX_POINT_PRESS
             If i <> index Then BtnStartStop(i).Enabled = False
         Next
     End Sub
@@ -922,7 +922,7 @@ Public Class FrmCal_Press
         For i = 1 To bound
             BtnStartStop(i).Enabled = True
         Next
-        For i = bound + 1 To 6
+        For i = bound + 1 To MAX_POINT_PRESS
             BtnStartStop(i).Enabled = False
         Next
 
@@ -964,7 +964,7 @@ Public Class FrmCal_Press
     'サンプル完フラグのクリア処理
     Private Sub Clear_SampleFinishFlag()
         Dim i As Integer
-        For i = 1 To 6
+        For i = 1 To MAX_POINT_PRESS
             mySampleFinishFlag(i) = False
         Next
     End Sub
@@ -1182,7 +1182,7 @@ Public Class FrmCal_Press
 
         StartButton_AllDisable(Index)     '自分以外のスタートストップボタンを無効
         Button_Disable()                    'その他のボタンを無効化
-        BtnStartStop(Index).Text = "■停止"        'ボタンのタイトルを変更
+        BtnStartStop(Index).Text = STR_STOP_BTN        'ボタンのタイトルを変更
 
         TxtStdPress(Index).Focus()
 
@@ -1236,7 +1236,7 @@ Public Class FrmCal_Press
                             Case EnumCOMM_RESPONSE.COMM_RES_OK
                                 myMeasureCount += 1
                                 myPress(myMeasureCount) = press
-                                TxtPress(Index).Text = myPress(myMeasureCount).ToString("0.0")
+                                TxtPress(Index).Text = myPress(myMeasureCount).ToString(PRESS_FORMAT)
 
                             Case EnumCOMM_RESPONSE.COMM_RES_TIMEOUT
                                 RetryCount += 1
@@ -1285,7 +1285,7 @@ Public Class FrmCal_Press
 
                         '差圧測定値
                         Press_Ave(Index) = total / myMeasureCount
-                        TxtPress(Index).Text = Press_Ave(Index).ToString("0.0")
+                        TxtPress(Index).Text = Press_Ave(Index).ToString(PRESS_FORMAT)
                         mySampleStatus = EnumSampleStatus.mcSAMPLE_FINISH
 
                         MyDispMessage(EnumMSGID.MSGID_FINISH_SAMPLE)
@@ -1306,7 +1306,7 @@ Public Class FrmCal_Press
         Reset_PrgBar()
         StartButton_Enable()                    'スタートストップボタンを有効
         Button_Enable()                         'その他のボタンを有効化
-        BtnStartStop(Index).Text = "＞開始"     'ボタンのタイトルを変更
+        BtnStartStop(Index).Text = STR_START_BTN     'ボタンのタイトルを変更
 
         Usb_DeviceClose()
 
@@ -1326,39 +1326,39 @@ Public Class FrmCal_Press
 
         Select Case MsgId
             Case EnumMSGID.MSGID_BLANK          '空白
-                LblMessage.Text = ""
-                LblSampleMessage.Text = ""
+                LblMessage.Text = MSG_BLANK
+                LblSampleMessage.Text = MSG_BLANK
 
             Case EnumMSGID.MSGID_NO_SAMPLE      '未サンプリングステータス
-                LblMessage.Text = "未サンプリング"
-                LblSampleMessage.Text = "未サンプリング"
+                LblMessage.Text = MSG_NO_SAMPLE
+                LblSampleMessage.Text = MSG_NO_SAMPLE
 
             Case EnumMSGID.MSGID_NO_FINISH_POINT    '未測定のポイントがあります
-                LblMessage.Text = "未測定のポイントあり"
-                LblSampleMessage.Text = "未測定のポイントあり"
+                LblMessage.Text = MSG_NO_FINISH_POINT
+                LblSampleMessage.Text = MSG_NO_FINISH_POINT
 
             Case EnumMSGID.MSGID_EXEC_SAMPLE    'サンプリング中
-                LblMessage.Text = "サンプリング中"
-                LblSampleMessage.Text = "サンプリング中"
+                LblMessage.Text = MSG_EXEC_SAMPLE
+                LblSampleMessage.Text = MSG_EXEC_SAMPLE
 
             Case EnumMSGID.MSGID_FINISH_SAMPLE      'サンプリング終了
-                LblMessage.Text = "サンプリング終了"
-                LblSampleMessage.Text = "サンプリング終了"
+                LblMessage.Text = MSG_FINISH_SAMPLE
+                LblSampleMessage.Text = MSG_FINISH_SAMPLE
 
             Case EnumMSGID.MSGID_FINISH_CAL_COEFS      '補正係数計算完了
-                LblMessage.Text = "係数計算完了"
+                LblMessage.Text = MSG_FINISH_CAL_COEFS
                 LblSampleMessage.Text = ""
 
             Case EnumMSGID.MSGID_FINISH_PRESS_COEFS      '補正係数設定完了
-                LblMessage.Text = "圧力補正係数設定完了"
+                LblMessage.Text = MSG_FINISH_PRESS_COEFS
                 LblSampleMessage.Text = ""
 
             Case EnumMSGID.MSGID_ERROR_COMM     '通信エラー
-                LblMessage.Text = "通信エラー"
-                LblSampleMessage.Text = "通信エラー"
+                LblMessage.Text = MSG_ERROR_COMM
+                LblSampleMessage.Text = MSG_ERROR_COMM
 
             Case EnumMSGID.MSGID_ERROR_PRESS_COEFS     '圧力補正係数設定エラー
-                LblMessage.Text = "圧力補正係数設定エラー"
+                LblMessage.Text = MSG_ERROR_PRESS_COEFS
                 LblSampleMessage.Text = ""
 
                 '仮
