@@ -19,13 +19,13 @@ Module modRegistry
 
         ' An empty string means the Version value is absent; only an exact "0.01" skips the full
         ' reinitialization below.
-        version = GetSetting("GALBEDEX", "SYSTEM", "Version", "")
+        version = GetSetting(APP_NAME, "SYSTEM", "Version", "")
         '-------------------------------------------------------------------------------------------------
         ' レジストリデータのチェック
         '   "SYSTEM"レジストリ内の変数 "version"をチェックし、下記の処理を行なう。
         '       "version" が存在しないか、"0.01" 以外：レジストリデータを全て初期化する。
         '       "version" が"0.01 とする
-        If version <> "0.01" Then
+        If version <> REGISTRY_VERSION Then
             If version = "" Then
                 'レジストリデータ(新規作成")
                 DispMessage_Registry_NewMake()
@@ -67,7 +67,7 @@ Module modRegistry
         '   レジストリデータを最初から作成する場合。
         '-------------------------------------------------------------------------------------------------
         ' レジストリデータの登録番号にバージョンを記録する
-        SaveSetting("GALBEDEX", "SYSTEM", "Version", "0.01")
+        SaveSetting(APP_NAME, "SYSTEM", "Version", REGISTRY_VERSION)
         ' 操作者情報のレジストリデータを初期化する
         Call Reg_Init_OperatorInfo()
         ' データ保存先のレジストリデータを初期化する
@@ -82,7 +82,7 @@ Module modRegistry
 
     ' Systemのパスワードをレジストリよりロードする関数
     Public Sub Reg_Load_SystemPassword()
-        SystemPassword = GetSetting("GALBEDEX", "SYSTEM", "Pwd", "")
+        SystemPassword = GetSetting(APP_NAME, "SYSTEM", "Pwd", "")
     End Sub
 
     ' 操作者情報のレジストリデータを初期化する
@@ -102,20 +102,20 @@ Module modRegistry
         With OperatorInfo
             ' The stored text is converted to Short on assignment, so a non-numeric value raises
             ' an error here.
-            OperatorCount = GetSetting("GALBEDEX", "SYSTEM", "OperatorRegCount", "0")
+            OperatorCount = GetSetting(APP_NAME, "SYSTEM", "OperatorRegCount", "0")
             .OperatorRegCount = OperatorCount
             'コレクションを作成
             .OperatorNames = New Collection
 
             For i = 1 To OperatorCount
                 RegKeyName = "Operator" & i.ToString
-                RegKeyData = GetSetting("GALBEDEX", "SYSTEM", RegKeyName, "")
+                RegKeyData = GetSetting(APP_NAME, "SYSTEM", RegKeyName, "")
                 ' Loading stops at the first empty name, so the collection can hold fewer names
                 ' than OperatorRegCount reports.
                 If RegKeyData = "" Then Exit For
                 .OperatorNames.Add(RegKeyData)
             Next
-            .LastOperator = GetSetting("GALBEDEX", "SYSTEM", "LastOperator", "")
+            .LastOperator = GetSetting(APP_NAME, "SYSTEM", "LastOperator", "")
 
         End With
     End Sub
@@ -133,10 +133,10 @@ Module modRegistry
             For i = 1 To OperatorCount
                 RegKeyName = "Operator" & i.ToString
                 ' Collection items start at 1, matching the Operator1 to OperatorN key names.
-                SaveSetting("GALBEDEX", "SYSTEM", RegKeyName, .OperatorNames.Item(i))
+                SaveSetting(APP_NAME, "SYSTEM", RegKeyName, .OperatorNames.Item(i))
             Next
-            SaveSetting("GALBEDEX", "SYSTEM", "OperatorRegCount", .OperatorRegCount.ToString)
-            SaveSetting("GALBEDEX", "SYSTEM", "LastOperator", .LastOperator.ToString)
+            SaveSetting(APP_NAME, "SYSTEM", "OperatorRegCount", .OperatorRegCount.ToString)
+            SaveSetting(APP_NAME, "SYSTEM", "LastOperator", .LastOperator.ToString)
         End With
     End Sub
 
@@ -149,12 +149,12 @@ Module modRegistry
     Public Sub Reg_Load_DataSaveFolder()
         Dim RegKeyName As String : RegKeyName = "DataSaveFolder"
         ' The default is used only when the key is absent; the folder is not created here.
-        DataSaveFolder = GetSetting("GALBEDEX", "SYSTEM", RegKeyName, "C:\GALBEDEX\Data")
+        DataSaveFolder = GetSetting(APP_NAME, "SYSTEM", RegKeyName, DATA_SAVE_FOLDER)
     End Sub
 
     Public Sub Reg_Save_DataSaveFolder()
         Dim RegkeyName As String : RegkeyName = "DataSaveFolder"
-        SaveSetting("GALBEDEX", "SYSTEM", RegkeyName, DataSaveFolder)
+        SaveSetting(APP_NAME, "SYSTEM", RegkeyName, DataSaveFolder)
     End Sub
 
     ' 計測のセットアップ用レジストリデータを初期化する
@@ -167,17 +167,17 @@ Module modRegistry
     Public Sub Reg_Load_Setup()
         ' Values are stored as text and converted to the PsInfo field types on assignment, with
         ' defaults of 5, -1 and True.
-        PsInfo.LogInterval = GetSetting("GALBEDEX", "SYSTEM", "LogInterval", "5")
-        PsInfo.Judge = GetSetting("GALBEDEX", "SYSTEM", "Judge", "-1")
-        PsInfo.AlarmSw = GetSetting("GALBEDEX", "SYSTEM", "AlarmSW", "True")
+        PsInfo.LogInterval = GetSetting(APP_NAME, "SYSTEM", "LogInterval", "5")
+        PsInfo.Judge = GetSetting(APP_NAME, "SYSTEM", "Judge", "-1")
+        PsInfo.AlarmSw = GetSetting(APP_NAME, "SYSTEM", "AlarmSW", "True")
     End Sub
 
     ' 計測のセットアップデータをレジストリにセーブする
     Public Sub Reg_Save_Setup()
-        SaveSetting("GALBEDEX", "SYSTEM", "LogInterval", PsInfo.LogInterval)
-        SaveSetting("GALBEDEX", "SYSTEM", "Judge", PsInfo.Judge)
+        SaveSetting(APP_NAME, "SYSTEM", "LogInterval", PsInfo.LogInterval)
+        SaveSetting(APP_NAME, "SYSTEM", "Judge", PsInfo.Judge)
         ' CStr writes "True" or "False", the same form as the load default.
-        SaveSetting("GALBEDEX", "SYSTEM", "AlarmSW", CStr(PsInfo.AlarmSw))
+        SaveSetting(APP_NAME, "SYSTEM", "AlarmSW", CStr(PsInfo.AlarmSw))
 
     End Sub
 
@@ -192,11 +192,11 @@ Module modRegistry
         Dim RegKeyName As String
         Dim j As Short
 
-        For j = 1 To 6
+        For j = 1 To MAX_POINT_PRESS
             RegKeyName = "StdPress" & j.ToString
             ' The in-memory StdPress(j) serves as the default, so whatever the array holds before
             ' loading is kept when a key is missing. Only indices 1 to 6 are read or written.
-            SetData.StdPress(j) = GetSetting("GALBEDEX", "SYSTEM", RegKeyName, SetData.StdPress(j).ToString)
+            SetData.StdPress(j) = GetSetting(APP_NAME, "SYSTEM", RegKeyName, SetData.StdPress(j).ToString)
         Next
 
     End Sub
@@ -205,9 +205,9 @@ Module modRegistry
     Public Sub Reg_Save_StdPress()
         Dim RegKeyName As String
         Dim j As Short
-        For j = 1 To 6
+        For j = 1 To MAX_POINT_PRESS
             RegKeyName = "StdPress" & j.ToString
-            SaveSetting("GALBEDEX", "SYSTEM", RegKeyName, SetData.StdPress(j).ToString)
+            SaveSetting(APP_NAME, "SYSTEM", RegKeyName, SetData.StdPress(j).ToString)
         Next
     End Sub
 
@@ -219,12 +219,12 @@ Module modRegistry
 
     Public Sub Reg_Load_LineType()
         Dim RegKeyName As String = "LineType"
-        SetData.LineType = GetSetting("GALBEDEX", "SYSTEM", RegKeyName, "0")
+        SetData.LineType = GetSetting(APP_NAME, "SYSTEM", RegKeyName, "0")
     End Sub
 
     Public Sub Reg_Save_LineType()
         Dim RegKeyName As String = "LineType"
-        SaveSetting("GALBEDEX", "SYSTEM", RegKeyName, SetData.LineType.ToString)
+        SaveSetting(APP_NAME, "SYSTEM", RegKeyName, SetData.LineType.ToString)
     End Sub
 
     Public Sub Reg_Init_PressSampleTime()
@@ -234,12 +234,12 @@ Module modRegistry
 
     Public Sub Reg_Load_PressSampleTime()
         Dim RegKeyName As String = "PressSampleTime"
-        SetData.Press_SampleTime = GetSetting("GALBEDEX", "SYSTEM", RegKeyName, "10")
+        SetData.Press_SampleTime = GetSetting(APP_NAME, "SYSTEM", RegKeyName, "10")
     End Sub
 
     Public Sub Reg_Save_PressSampleTime()
         Dim RegKeyName As String = "PressSampleTime"
-        SaveSetting("GALBEDEX", "SYSTEM", RegKeyName, SetData.Press_SampleTime.ToString)
+        SaveSetting(APP_NAME, "SYSTEM", RegKeyName, SetData.Press_SampleTime.ToString)
     End Sub
 
 End Module
