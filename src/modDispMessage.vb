@@ -170,8 +170,8 @@ Module modDispMessage
     Public Function DispMessage_Query_LogFileErase() As MsgBoxResult
 
         Dim Title As String = "ログファイル消去"
-        ' Enter selects Yes here as well. The model name is a fixed argument to String.Format.
-        DispMessage_Query_LogFileErase = MsgBox(String.Format("{0}本体のログファイルを全て消去します。", "BELVONIA-1") & vbCrLf & _
+        ' Enter selects Yes here as well.
+        DispMessage_Query_LogFileErase = MsgBox(String.Format("{0}本体のログファイルを全て消去します。", TARGET_DEVICE_NAME) & vbCrLf & _
                  "よろしいですか？", _
                  MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.YesNo, _
                  Title)
@@ -265,10 +265,9 @@ Module modDispMessage
     Public Function DispMessage_Error_Info() As MsgBoxResult
 
         Dim Title As String = "対象外モデル接続エラー"
-        ' Both format slots take the same literal model name, so a rename touches both, as well as
-        ' the other messages that pass it.
-        DispMessage_Error_Info = MsgBox(String.Format("通信相手が{0}ではありません。", "BELVONIA-1") & vbCrLf & _
-                                String.Format("{0}を接続して下さい。", "BELVONIA-1"), _
+        ' Both format slots take the model name.
+        DispMessage_Error_Info = MsgBox(String.Format("通信相手が{0}ではありません。", TARGET_DEVICE_NAME) & vbCrLf & _
+                                String.Format("{0}を接続して下さい。", TARGET_DEVICE_NAME), _
                  MsgBoxStyle.Critical, _
                  Title)
 
@@ -277,8 +276,7 @@ Module modDispMessage
     Public Function DispMessage_Error_UsbDeviceNone() As MsgBoxResult
 
         Dim Title As String = "デバイス接続無し"
-        ' The model name is a literal here too.
-        DispMessage_Error_UsbDeviceNone = MsgBox(String.Format("{0}が接続されていません。", "BELVONIA-1") & vbCrLf & _
+        DispMessage_Error_UsbDeviceNone = MsgBox(String.Format("{0}が接続されていません。", TARGET_DEVICE_NAME) & vbCrLf & _
                                                                 "USBケーブルが接続されているか確認して下さい。", _
                  MsgBoxStyle.Critical, _
                  Title)
@@ -330,7 +328,7 @@ Module modDispMessage
         Dim Title As String = "通信エラー"
         ' The model name is inserted into the middle line only.
         DispMessage_Error_NoResponse = MsgBox("応答がありませんでした。" & vbCrLf & _
-                                              String.Format("{0}の電源が入っているか、他のアプリケーションで", "BELVONIA-1") & vbCrLf & _
+                                              String.Format("{0}の電源が入っているか、他のアプリケーションで", TARGET_DEVICE_NAME) & vbCrLf & _
                                               "使用中でないかを確認し、再度試して下さい。", _
                  MsgBoxStyle.Critical, _
                  Title)
@@ -359,7 +357,7 @@ Module modDispMessage
 
     Public Function DispMessage_Error_LogData() As MsgBoxResult
 
-        Dim Title As String = "GALBEDEX"
+        Dim Title As String = APP_NAME
         DispMessage_Error_LogData = MsgBox("データに無効な値が含まれています。" & vbCrLf & _
                                            "通信を中止します。", _
                                           MsgBoxStyle.Critical, _
@@ -379,9 +377,8 @@ Module modDispMessage
     Public Function DispMessage_Error_DataValue() As MsgBoxResult
 
         Dim Title As String = "データエラー"
-        ' Renders as "-200Pa～200Paの範囲外…": argument 2 supplies the unit after both bounds. These
-        ' numbers are display text only.
-        DispMessage_Error_DataValue = MsgBox(String.Format("{0}{2}～{1}{2}の範囲外の数値は入力出来ません。", -200, 200, "Pa"), _
+        ' Renders as "-200Pa～200Paの範囲外…": argument 2 supplies the unit after both bounds.
+        DispMessage_Error_DataValue = MsgBox(String.Format("{0}{2}～{1}{2}の範囲外の数値は入力出来ません。", EDIT_VALUE_PRESS_MIN, EDIT_VALUE_PRESS_MAX, EDIT_VALUE_PRESS_UNIT), _
                                           MsgBoxStyle.Critical, _
                                           Title)
 
