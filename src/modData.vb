@@ -72,12 +72,12 @@ Module modData
             ' No counts from 1 while the array index starts at 0.
             Dr(0) = i + 1
             ' The fixed, zero-padded format makes text order equal time order.
-            Dr(1) = MeasureData(i).MeasureDateTime.ToString("yyyy/MM/dd HH:mm:ss")
+            Dr(1) = MeasureData(i).MeasureDateTime.ToString(LOGDATA_DATETIME_FORMAT)
             ' Values are rounded to one decimal as text and then stored in Single columns, so
             ' 12.36 is kept as 12.4.
-            Dr(2) = MeasureData(i).DiffPress.ToString("0.0")
-            Dr(3) = MeasureData(i).Temp.ToString("0.0")
-            Dr(4) = MeasureData(i).Humi.ToString("0.0")
+            Dr(2) = MeasureData(i).DiffPress.ToString(PRESS_FORMAT)
+            Dr(3) = MeasureData(i).Temp.ToString(TEMP_FORMAT)
+            Dr(4) = MeasureData(i).Humi.ToString(HUMI_FORMAT)
 
             ds.Tables(0).Rows.Add(Dr)
         Next
@@ -116,10 +116,10 @@ Module modData
             Dr = ds.Tables(0).NewRow
 
             Dr(0) = i + 1
-            Dr(1) = EditMeasureData(i).MeasureDateTime.ToString("yyyy/MM/dd HH:mm:ss")
-            Dr(2) = EditMeasureData(i).DiffPress.ToString("0.0")
-            Dr(3) = EditMeasureData(i).Temp.ToString("0.0")
-            Dr(4) = EditMeasureData(i).Humi.ToString("0.0")
+            Dr(1) = EditMeasureData(i).MeasureDateTime.ToString(LOGDATA_DATETIME_FORMAT)
+            Dr(2) = EditMeasureData(i).DiffPress.ToString(PRESS_FORMAT)
+            Dr(3) = EditMeasureData(i).Temp.ToString(TEMP_FORMAT)
+            Dr(4) = EditMeasureData(i).Humi.ToString(HUMI_FORMAT)
 
             ds.Tables(0).Rows.Add(Dr)
         Next

@@ -32,28 +32,28 @@ Module modLogDataFile
         writerFile = My.Computer.FileSystem.OpenTextFileWriter(FileName, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
         writerFile.WriteLine("GALBEDEX")                                                           '先頭行："GALBEDEX"
-        writerFile.WriteLine("保存ファイル名," & SaveFileName)                                      '記録データファイル名
-        writerFile.WriteLine("測定場所," & LogFileInfo.MeasureLocation)                            '測定場所
-        writerFile.WriteLine("記録者," & LogFileInfo.Person)                                       '記録者
+        writerFile.WriteLine(TITLE_SAVE_FILE_NAME & "," & SaveFileName)                                      '記録データファイル名
+        writerFile.WriteLine(TITLE_MEASURE_LOCATION & "," & LogFileInfo.MeasureLocation)                            '測定場所
+        writerFile.WriteLine(TITLE_PERSON & "," & LogFileInfo.Person)                                       '記録者
         ' Values are written without quoting. A comma inside location or person is read back only
         ' up to the comma, and comment entries come back as separate fields.
-        writerFile.Write("備考")
+        writerFile.Write(TITLE_COMMENT)
         For i = 1 To LogFileInfo.Comment.Length                                                       '記録データ備考
             writerFile.Write("," & LogFileInfo.Comment(i - 1))
         Next
         writerFile.Write(vbCrLf)
         ' Get_LogData parses this text with the ja-JP culture, so the format and culture must stay
         ' in step.
-        writerFile.WriteLine("記録開始日時," & LogFileInfo.LogFileData.StartDateTime.ToString("yyyy年MM月dd日 HH時mm分ss秒"))  '記録データの記録開始日時
-        writerFile.WriteLine("記録終了日時," & LogFileInfo.LogFileData.EndDateTime.ToString("yyyy年MM月dd日 HH時mm分ss秒"))  '記録データの記録終了日時
-        writerFile.WriteLine("記録間隔," & LogFileInfo.LogFileData.LogInterval.ToString)                               '記録間隔（単位：秒）
-        writerFile.WriteLine("判定値," & LogFileInfo.LogFileData.Judge.ToString)                                        '判定値
-        writerFile.WriteLine("データ数," & LogFileInfo.LogFileData.LogDataCount)                                     '記録データ数
+        writerFile.WriteLine(TITLE_START_DATETIME & "," & LogFileInfo.LogFileData.StartDateTime.ToString(LOGFILE_DATETIME_FORMAT))  '記録データの記録開始日時
+        writerFile.WriteLine(TITLE_END_DATETIME & "," & LogFileInfo.LogFileData.EndDateTime.ToString(LOGFILE_DATETIME_FORMAT))  '記録データの記録終了日時
+        writerFile.WriteLine(TITLE_LOG_INTERVAL & "," & LogFileInfo.LogFileData.LogInterval.ToString)                               '記録間隔（単位：秒）
+        writerFile.WriteLine(TITLE_LOG_JUDGE & "," & LogFileInfo.LogFileData.Judge.ToString)                                        '判定値
+        writerFile.WriteLine(TITLE_LOG_DATA_COUNT & "," & LogFileInfo.LogFileData.LogDataCount)                                     '記録データ数
 
         ' LogData must hold at least LogDataCount elements, counted from 0. Each row is pressure,
         ' temperature and humidity to one decimal place.
         For i = 1 To LogFileInfo.LogFileData.LogDataCount
-            writerFile.WriteLine("{0},{1},{2}", LogData(i - 1).DiffPress.ToString("0.0"), LogData(i - 1).Temp.ToString("0.0"), LogData(i - 1).Humi.ToString("0.0"))
+            writerFile.WriteLine("{0},{1},{2}", LogData(i - 1).DiffPress.ToString(PRESS_FORMAT), LogData(i - 1).Temp.ToString(TEMP_FORMAT), LogData(i - 1).Humi.ToString(HUMI_FORMAT))
         Next
 
         writerFile.Flush()
@@ -98,29 +98,29 @@ Module modLogDataFile
                     buf(i) = buf(i).Replace("""", "")
                     Lbuf = buf(i).Split(",")
                     Select Case Lbuf(0)
-                        Case "保存ファイル名"
-                        Case "測定場所"
+                        Case TITLE_SAVE_FILE_NAME
+                        Case TITLE_MEASURE_LOCATION
                             LogFileInfo.MeasureLocation = Lbuf(1)
-                        Case "記録者"
+                        Case TITLE_PERSON
                             LogFileInfo.Person = Lbuf(1)
-                        Case "備考"
+                        Case TITLE_COMMENT
                             ' A bare "備考" line gives an empty Comment array, the same as the
                             ' writer produces for no comments.
                             ReDim LogFileInfo.Comment(Lbuf.Length - 2)
                             For cnt As Integer = 1 To Lbuf.Length - 1
                                 LogFileInfo.Comment(cnt - 1) = Lbuf(cnt)
                             Next
-                        Case "記録開始日時"
+                        Case TITLE_START_DATETIME
                             LogFileInfo.LogFileData.StartDateTime = DateTime.Parse(Lbuf(1), cultureInfo, System.Globalization.DateTimeStyles.AssumeLocal)
                             dt = LogFileInfo.LogFileData.StartDateTime
-                        Case "記録終了日時"
+                        Case TITLE_END_DATETIME
                             LogFileInfo.LogFileData.EndDateTime = DateTime.Parse(Lbuf(1), cultureInfo, System.Globalization.DateTimeStyles.AssumeLocal)
-                        Case "記録間隔"
+                        Case TITLE_LOG_INTERVAL
                             LogFileInfo.LogFileData.LogInterval = Lbuf(1)
                             LogInterval = Lbuf(1)
-                        Case "判定値"
+                        Case TITLE_LOG_JUDGE
                             LogFileInfo.LogFileData.Judge = Lbuf(1)
-                        Case "データ数"
+                        Case TITLE_LOG_DATA_COUNT
                             LogFileInfo.LogFileData.LogDataCount = Lbuf(1)
                             data_count = 0
                             ReDim MeasureData(LogFileInfo.LogFileData.LogDataCount - 1)
@@ -172,19 +172,19 @@ Module modLogDataFile
         ' it. The name written is LogFileInfo.FileName, not the path passed in.
         writerFile = My.Computer.FileSystem.OpenTextFileWriter(FileName, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
-        writerFile.WriteLine("ファイル名," & LogFileInfo.FileName)                                                '記録データファイル名
-        writerFile.WriteLine("測定場所," & LogFileInfo.MeasureLocation)                            '測定場所
-        writerFile.WriteLine("記録者," & LogFileInfo.Person)                                       '記録者
+        writerFile.WriteLine(TITLE_FILE_NAME & "," & LogFileInfo.FileName)                                                '記録データファイル名
+        writerFile.WriteLine(TITLE_MEASURE_LOCATION & "," & LogFileInfo.MeasureLocation)                            '測定場所
+        writerFile.WriteLine(TITLE_PERSON & "," & LogFileInfo.Person)                                       '記録者
 
-        writerFile.Write("備考")
+        writerFile.Write(TITLE_COMMENT)
         For i = 1 To LogFileInfo.Comment.Length                                                       '記録データ備考
             writerFile.Write("," & LogFileInfo.Comment(i - 1))
         Next
         writerFile.Write(vbCrLf)
 
-        writerFile.WriteLine("記録開始日時," & LogFileInfo.LogFileData.StartDateTime.ToString("yyyy年MM月dd日 HH時mm分ss秒"))  '記録データの記録開始日時
-        writerFile.WriteLine("記録終了日時," & LogFileInfo.LogFileData.EndDateTime.ToString("yyyy年MM月dd日 HH時mm分ss秒"))  '記録データの記録終了日時
-        writerFile.WriteLine("記録間隔," & LogFileInfo.LogFileData.LogInterval.ToString)                               '記録間隔（単位：秒）
+        writerFile.WriteLine(TITLE_START_DATETIME & "," & LogFileInfo.LogFileData.StartDateTime.ToString(LOGFILE_DATETIME_FORMAT))  '記録データの記録開始日時
+        writerFile.WriteLine(TITLE_END_DATETIME & "," & LogFileInfo.LogFileData.EndDateTime.ToString(LOGFILE_DATETIME_FORMAT))  '記録データの記録終了日時
+        writerFile.WriteLine(TITLE_LOG_INTERVAL & "," & LogFileInfo.LogFileData.LogInterval.ToString)                               '記録間隔（単位：秒）
 
         writerFile.WriteLine()                                 '下に項目名を記載するため1行空行を挿入
 
@@ -192,7 +192,7 @@ Module modLogDataFile
             With LogData(i - 1)
                 ' Rows are numbered from 1 and split the stored time into separate date and time
                 ' columns.
-                writerFile.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", i.ToString, .MeasureDateTime.ToString("yyyy/MM/dd"), .MeasureDateTime.ToString("HH:mm:ss"), .DiffPress.ToString("0.0"), .Temp.ToString("0.0"), .Humi.ToString("0.0")))
+                writerFile.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", i.ToString, .MeasureDateTime.ToString(LOGDATA_DATE_FORMAT), .MeasureDateTime.ToString(LOGDATA_TIME_FORMAT), .DiffPress.ToString(PRESS_FORMAT), .Temp.ToString(TEMP_FORMAT), .Humi.ToString(HUMI_FORMAT)))
             End With
         Next
 
