@@ -1053,10 +1053,10 @@ Public Class FrmCal_Press
 
                     Else
                         Dim res As EnumCOMM_RESPONSE
-                        Dim sendData As String = ""
+                        Dim recv_data As String = ""
 
                         '圧力調整モードへ
-                        res = Comm.Comm_OCP(1, sendData)
+                        res = Comm.Comm_OCP(1, recv_data)
                         If res <> EnumCOMM_RESPONSE.COMM_RES_OK Then
                             DispMessage_Error_CommTimeout()
                         Else
@@ -1067,15 +1067,15 @@ Public Class FrmCal_Press
                             myCalPressFlag = True
 
                             'Ｚ点校正処理
-                            sendData = ""
-                            res = Comm.Comm_ZOF(sendData)
+                            recv_data = ""
+                            res = Comm.Comm_ZOF(recv_data)
 
                             If res <> EnumCOMM_RESPONSE.COMM_RES_OK Then
                                 DispMessage_Error_CommTimeout()
                             Else
                                 '圧力表示要求
-                                sendData = ""
-                                res = Comm.Comm_PCI(sendData)
+                                recv_data = ""
+                                res = Comm.Comm_PCI(recv_data)
 
                                 If res <> EnumCOMM_RESPONSE.COMM_RES_OK Then
                                     DispMessage_Error_CommTimeout()
@@ -1462,16 +1462,16 @@ Public Class FrmCal_Press
                 Case System.Windows.Forms.DialogResult.OK   'OKボタンがクリックされたとき
                     Dim FileName As String
 
-                    Dim dirName As String
+                    Dim SaveFileName As String
                     Dim fnum As Integer
 
                     FileName = DlgFileSave.FileName
 
                     ' The file name alone is shown in the results. Its folder becomes the next
                     ' initial folder, saved only after the write succeeds.
-                    dirName = System.IO.Path.GetFileName(FileName)
+                    SaveFileName = System.IO.Path.GetFileName(FileName)
 
-                    CalResult_Insert("ﾌｧｲﾙ名," & dirName)
+                    CalResult_Insert("ﾌｧｲﾙ名," & SaveFileName)
 
                     '選択されたファイル名を処理する
                     Try
