@@ -19,15 +19,15 @@ Public Class FrmAbout
         ' バージョン情報で提供されるバージョン番号を表示します。
         Dim major As Integer = My.Application.Info.Version.Major
         Dim minor As Integer = My.Application.Info.Version.Minor
-        Dim revision As Integer = My.Application.Info.Version.Build
+        Dim build As Integer = My.Application.Info.Version.Build
         Dim v As String
 
         ' Build is shown as the third part only when it is not zero, and minor is padded to two
         ' digits: 1.2.0 -> "1.02", 1.2.3 -> "1.02.3". Revision is never shown.
-        If revision = 0 Then
+        If build = 0 Then
             v = major.ToString() & "." & minor.ToString("00")
         Else
-            v = major.ToString() & "." & minor.ToString("00") & "." & revision.ToString()
+            v = major.ToString() & "." & minor.ToString("00") & "." & build.ToString()
         End If
         lblVersion.Text = "Version " & v
 
@@ -38,7 +38,7 @@ Public Class FrmAbout
         lblCompanyName.Text = My.Application.Info.CompanyName
     End Sub
 
-    Private Sub BtnOK_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+    Private Sub BtnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         Me.Close()
     End Sub
 End Class

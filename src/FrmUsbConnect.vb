@@ -9,17 +9,17 @@ Public Class FrmUsbConnect
 
         Dim i As Integer
 
-        Dim Retcode As Integer
+        Dim DeviceCount As Integer
 
-        Retcode = CInt(UsbModule.Usb_GetDeviceCount())
+        DeviceCount = CInt(UsbModule.Usb_GetDeviceCount())
 
         ' A count of zero shows an error text in place of the list.
-        If Retcode = 0 Then
+        If DeviceCount = 0 Then
             Me.txtUsb.Text = "ｴﾗｰ! (ｺｰﾄﾞ=2)" & vbCrLf & """DEVICE NOT FOUND"""
 
         Else
             ' Devices are queried by zero-based index but listed from 1, one per line.
-            For i = 0 To Retcode - 1
+            For i = 0 To DeviceCount - 1
                 Me.txtUsb.Text = Me.txtUsb.Text & CStr(i + 1) & "：" & UsbModule.Usb_GetDeviceDescription(i) & vbCrLf
             Next
         End If
