@@ -370,12 +370,12 @@ Public Class FrmMain
             '------------------------------------------------------
             '=RCL
             '   時刻取得コマンド
-            Dim i As Integer
-            Dim j As Integer
-            Dim k As Integer
-            Dim l As Integer
-            Dim m As Integer
-            Dim n As Integer
+            Dim iYear As Integer
+            Dim iMonth As Integer
+            Dim iDay As Integer
+            Dim iHour As Integer
+            Dim iMinute As Integer
+            Dim iSecond As Integer
 
             RetryCount = 0
             Do
@@ -395,15 +395,15 @@ Public Class FrmMain
                             Case Else
                                 ' The RCL clock field is fixed-width yyyyMMddHHmmss, 14
                                 ' characters, read by position.
-                                i = CInt(sData(1).Substring(0, 4))
-                                j = CInt(sData(1).Substring(4, 2))
-                                k = CInt(sData(1).Substring(6, 2))
-                                l = CInt(sData(1).Substring(8, 2))
-                                m = CInt(sData(1).Substring(10, 2))
-                                n = CInt(sData(1).Substring(12, 2))
+                                iYear = CInt(sData(1).Substring(0, 4))
+                                iMonth = CInt(sData(1).Substring(4, 2))
+                                iDay = CInt(sData(1).Substring(6, 2))
+                                iHour = CInt(sData(1).Substring(8, 2))
+                                iMinute = CInt(sData(1).Substring(10, 2))
+                                iSecond = CInt(sData(1).Substring(12, 2))
 
                                 ' The clock is stored as preformatted text for display.
-                                PsInfo.Clock = New Date(i, j, k, l, m, n).ToString(CLOCK_DATETIME_FORMAT)
+                                PsInfo.Clock = New Date(iYear, iMonth, iDay, iHour, iMinute, iSecond).ToString(CLOCK_DATETIME_FORMAT)
                         End Select
 
                     Case Else
@@ -444,13 +444,13 @@ Public Class FrmMain
                                         ' The RLF date field carries a two-digit year, and 2000 is
                                         ' added to it. The RCL clock field below carries a
                                         ' four-digit year instead.
-                                        i = CInt(CDbl(sData(2).Substring(0, 2)) + 2000)
-                                        j = CInt(sData(2).Substring(2, 2))
-                                        k = CInt(sData(2).Substring(4, 2))
-                                        l = CInt(sData(2).Substring(6, 2))
-                                        m = CInt(sData(2).Substring(8, 2))
-                                        n = CInt(sData(2).Substring(10, 2))
-                                        .LogFileData.StartDateTime = New Date(i, j, k, l, m, n)
+                                        iYear = CInt(CDbl(sData(2).Substring(0, 2)) + 2000)
+                                        iMonth = CInt(sData(2).Substring(2, 2))
+                                        iDay = CInt(sData(2).Substring(4, 2))
+                                        iHour = CInt(sData(2).Substring(6, 2))
+                                        iMinute = CInt(sData(2).Substring(8, 2))
+                                        iSecond = CInt(sData(2).Substring(10, 2))
+                                        .LogFileData.StartDateTime = New Date(iYear, iMonth, iDay, iHour, iMinute, iSecond)
 
                                         .LogFileData.LogInterval = CInt(sData(3))
                                         .LogFileData.Judge = CSng(sData(4).Substring(0, 5))
@@ -693,21 +693,21 @@ Public Class FrmMain
                             DispMessage_Error_SetClock()
                         End If
 
-                        Dim i As Integer
-                        Dim j As Integer
-                        Dim k As Integer
-                        Dim l As Integer
-                        Dim m As Integer
-                        Dim n As Integer
+                        Dim iYear As Integer
+                        Dim iMonth As Integer
+                        Dim iDay As Integer
+                        Dim iHour As Integer
+                        Dim iMinute As Integer
+                        Dim iSecond As Integer
 
-                        i = CInt(sData(1).Substring(0, 4))
-                        j = CInt(sData(1).Substring(4, 2))
-                        k = CInt(sData(1).Substring(6, 2))
-                        l = CInt(sData(1).Substring(8, 2))
-                        m = CInt(sData(1).Substring(10, 2))
-                        n = CInt(sData(1).Substring(12, 2))
+                        iYear = CInt(sData(1).Substring(0, 4))
+                        iMonth = CInt(sData(1).Substring(4, 2))
+                        iDay = CInt(sData(1).Substring(6, 2))
+                        iHour = CInt(sData(1).Substring(8, 2))
+                        iMinute = CInt(sData(1).Substring(10, 2))
+                        iSecond = CInt(sData(1).Substring(12, 2))
 
-                        PsInfo.Clock = New Date(i, j, k, l, m, n).ToString(CLOCK_DATETIME_FORMAT)
+                        PsInfo.Clock = New Date(iYear, iMonth, iDay, iHour, iMinute, iSecond).ToString(CLOCK_DATETIME_FORMAT)
 
                     Case Else
                         RetryCount += 1
