@@ -122,7 +122,7 @@ Public Class FrmMain
         FrmAbout.Dispose()
     End Sub
 
-    Private Sub BtnFilemanage_Click(sender As System.Object, e As System.EventArgs) Handles BtnFileManage.Click
+    Private Sub BtnFileManage_Click(sender As System.Object, e As System.EventArgs) Handles BtnFileManage.Click
         FrmFilemanage.ShowDialog()
         FrmFilemanage.Dispose()
     End Sub
@@ -976,7 +976,7 @@ Public Class FrmMain
 
     Private Function Get_LogData_Start() As EnumCOMM_RESPONSE
         Dim iRes As EnumCOMM_RESPONSE
-        Dim ilno As Integer
+        Dim iStatus As Integer
 
 
         LogDataGetFlag = True
@@ -1015,9 +1015,9 @@ Public Class FrmMain
 
                 Select Case iRes
                     Case EnumCOMM_RESPONSE.COMM_RES_OK
-                        ilno = CInt(LogReceiveData.Split(",")(0).Substring(1, 1))
+                        iStatus = CInt(LogReceiveData.Split(",")(0).Substring(1, 1))
 
-                        Select Case ilno
+                        Select Case iStatus
 
                             Case EnumCOMM_RESPONSE.COMM_RES_OK
 
@@ -1033,7 +1033,7 @@ Public Class FrmMain
                                 BtnGetLogData.Text = LABEL_GET_LOGDATA_START
                                 ' The device's own status replaces COMM_RES_OK, so the parsing
                                 ' step below is skipped and the caller sees a failure.
-                                iRes = CType(ilno, EnumCOMM_RESPONSE)
+                                iRes = CType(iStatus, EnumCOMM_RESPONSE)
 
                         End Select
 
