@@ -1241,49 +1241,25 @@ Public Class FrmMain
     ''' </summary>
     Private Function LblLogFileNo(ByVal Index As Short) As Label
 
-        Dim ctrl As String
-
-        ctrl = "LblLogFileNo_" & Index.ToString
-
-        LblLogFileNo = CType(FindControlByFieldNames(ctrl), Label)
-
-        Return LblLogFileNo
+        Return CType(FindControlByFieldNames("LblLogFileNo_" & Index.ToString), Label)
 
     End Function
 
     Private Function LblStartDateTime(ByVal Index As Short) As Label
 
-        Dim ctrl As String
-
-        ctrl = "LblStartDateTime_" & Index.ToString
-
-        LblStartDateTime = CType(FindControlByFieldNames(ctrl), Label)
-
-        Return LblStartDateTime
+        Return CType(FindControlByFieldNames("LblStartDateTime_" & Index.ToString), Label)
 
     End Function
 
     Private Function LblEndDateTime(ByVal Index As Short) As Label
 
-        Dim ctrl As String
-
-        ctrl = "LblEndDateTime_" & Index.ToString
-
-        LblEndDateTime = CType(FindControlByFieldNames(ctrl), Label)
-
-        Return LblEndDateTime
+        Return CType(FindControlByFieldNames("LblEndDateTime_" & Index.ToString), Label)
 
     End Function
 
     Private Function LblLogDataCount(ByVal Index As Short) As Label
 
-        Dim ctrl As String
-
-        ctrl = "LblLogDataCount_" & Index.ToString
-
-        LblLogDataCount = CType(FindControlByFieldNames(ctrl), Label)
-
-        Return LblLogDataCount
+        Return CType(FindControlByFieldNames("LblLogDataCount_" & Index.ToString), Label)
 
     End Function
 
