@@ -439,7 +439,7 @@ Module Comm
             ReceiveBuff = ""
         End If
 
-        GetReceiveData = CType(tmp, EnumCOMM_RESPONSE)
+        GetReceiveData = tmp
 
     End Function
 
@@ -467,9 +467,9 @@ Module Comm
             ReceiveData = ""
 
             ' Integer division by 15. For example, 47 characters gives 3.
-            LogDataGetCount = CInt(Len(ReceiveBuff)) \ 15
+            LogDataGetCount = Len(ReceiveBuff) \ 15
         Else
-            LogDataGetCount = CInt(Len(ReceiveData)) \ 15
+            LogDataGetCount = Len(ReceiveData) \ 15
         End If
 
     End Sub

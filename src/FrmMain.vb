@@ -444,7 +444,7 @@ Public Class FrmMain
                                         ' The RLF date field carries a two-digit year, and 2000 is
                                         ' added to it. The RCL clock field below carries a
                                         ' four-digit year instead.
-                                        iYear = CInt(CDbl(sData(2).Substring(0, 2)) + 2000)
+                                        iYear = CInt(sData(2).Substring(0, 2)) + 2000
                                         iMonth = CInt(sData(2).Substring(2, 2))
                                         iDay = CInt(sData(2).Substring(4, 2))
                                         iHour = CInt(sData(2).Substring(6, 2))
