@@ -23,7 +23,7 @@ Public Class FrmLogData
 
         TxtMeasureLocation.MaxLength = LIMIT_MEASURE_LOCATION_LENGTH
         TxtPerson.MaxLength = LIMIT_PERSON_LENGTH
-        TxtComment.MaxLength = LIMIT_COMMECT_LENGTH
+        TxtComment.MaxLength = LIMIT_COMMENT_LENGTH
 
         DgvLogData.DataSource = Get_MeasureData().Tables(0)
 

@@ -65,7 +65,7 @@ Module modConst
     Public Const CSV_FILE_EXT As String = ".csv"
     Public Const CSV_FILE_FILTER As String = "カンマ区切りファイル(*.csv)|*.csv"
 
-#Region "indivisual data file information titles"
+#Region "individual data file information titles"
     '------------------------------------------------------------------------------
     ' 個別データ情報
     '------------------------------------------------------------------------------
@@ -100,7 +100,7 @@ Module modConst
     Public Const LIMIT_MEASURE_LOCATION_LENGTH As Integer = 46              '測定場所文字数
     Public Const LIMIT_MEASURE_COMPANY_LENGTH As Integer = 46               '測定会社文字数
     Public Const LIMIT_PERSON_LENGTH As Integer = 46                        '記録者文字数
-    Public Const LIMIT_COMMECT_LENGTH As Integer = 400                      'コメント文字数
+    Public Const LIMIT_COMMENT_LENGTH As Integer = 400                      'コメント文字数
 
 #Region "Print Format Texts"
     '--------------------------------------------------------------------------
