@@ -384,7 +384,7 @@ Module Comm
         '   1制御文字が読み込めない
         '   2データ不正
 
-        Dim dtmp As Integer
+        Dim rcvCount As Integer
         Dim sdt As String
 
         ' A cancel requested before this wait starts is cleared here and ignored.
@@ -398,7 +398,7 @@ Module Comm
             ' neither flag could change and the loop would spin forever.
             System.Windows.Forms.Application.DoEvents()
             sdt = ""
-            dtmp = Usb.Receive(sdt) '受信バッファからデータ取り出し
+            rcvCount = Usb.Receive(sdt) '受信バッファからデータ取り出し
 
             ' A true ReceiveStatus means the read failed. A pending cancel still wins and returns
             ' COMM_RES_CANCEL.
@@ -410,7 +410,7 @@ Module Comm
                 Return EnumCOMM_RESPONSE.COMM_RES_ERROR_NOTACCEPT '受信エラー(制御文字が読み込めない等)
 
             Else
-                If dtmp Then
+                If rcvCount Then
                     CommReceive(sdt)  '受信データを文字列に変換
                     ' Restarting on every chunk makes tm the longest allowed gap between chunks,
                     ' not a limit on the whole reply.
