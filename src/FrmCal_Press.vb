@@ -483,7 +483,6 @@ Public Class FrmCal_Press
         TotalSampleFinishFlag = Check_TotalSampleFinish(point_cnt)
 
         If TotalSampleFinishFlag = False Then
-            'メッセージダイアログ表示処理セクション 13
             DispMessage_Error_NoSamplePoint()
             MyDispMessage(EnumMSGID.MSGID_NO_FINISH_POINT)
 
@@ -889,7 +888,6 @@ Public Class FrmCal_Press
     End Sub
 
     Private Sub TmrSampleInterval_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TmrSampleInterval.Tick
-        'メッセージダイアログ表示処理セクション　301
         mySampleTime += 1
         ' Counts whole seconds. The sampling loop compares mySampleTime itself rather than this
         ' flag.
@@ -1265,7 +1263,6 @@ Public Class FrmCal_Press
 
                 Select Case mySampleStatus
                     Case EnumSampleStatus.mcSAMPLE_STOP
-                        'メッセージダイアログ表示処理セクション 22
                         DispMessage_Stop_Sample()
                         MyDispMessage(EnumMSGID.MSGID_STOP_SAMPLE)
                     Case EnumSampleStatus.mcSAMPLE_ERROR_STOP
