@@ -147,14 +147,12 @@ Module modRegistry
     End Sub
 
     Public Sub Reg_Load_DataSaveFolder()
-        Dim RegKeyName As String : RegKeyName = "DataSaveFolder"
         ' The default is used only when the key is absent; the folder is not created here.
-        DataSaveFolder = GetSetting(APP_NAME, "SYSTEM", RegKeyName, DATA_SAVE_FOLDER)
+        DataSaveFolder = GetSetting(APP_NAME, "SYSTEM", "DataSaveFolder", DATA_SAVE_FOLDER)
     End Sub
 
     Public Sub Reg_Save_DataSaveFolder()
-        Dim RegkeyName As String : RegkeyName = "DataSaveFolder"
-        SaveSetting(APP_NAME, "SYSTEM", RegkeyName, DataSaveFolder)
+        SaveSetting(APP_NAME, "SYSTEM", "DataSaveFolder", DataSaveFolder)
     End Sub
 
     ' 計測のセットアップ用レジストリデータを初期化する
@@ -218,13 +216,11 @@ Module modRegistry
     End Sub
 
     Public Sub Reg_Load_LineType()
-        Dim RegKeyName As String = "LineType"
-        SetData.LineType = GetSetting(APP_NAME, "SYSTEM", RegKeyName, "0")
+        SetData.LineType = GetSetting(APP_NAME, "SYSTEM", "LineType", "0")
     End Sub
 
     Public Sub Reg_Save_LineType()
-        Dim RegKeyName As String = "LineType"
-        SaveSetting(APP_NAME, "SYSTEM", RegKeyName, SetData.LineType.ToString)
+        SaveSetting(APP_NAME, "SYSTEM", "LineType", SetData.LineType.ToString)
     End Sub
 
     Public Sub Reg_Init_PressSampleTime()
@@ -233,13 +229,11 @@ Module modRegistry
     End Sub
 
     Public Sub Reg_Load_PressSampleTime()
-        Dim RegKeyName As String = "PressSampleTime"
-        SetData.Press_SampleTime = GetSetting(APP_NAME, "SYSTEM", RegKeyName, "10")
+        SetData.Press_SampleTime = GetSetting(APP_NAME, "SYSTEM", "PressSampleTime", "10")
     End Sub
 
     Public Sub Reg_Save_PressSampleTime()
-        Dim RegKeyName As String = "PressSampleTime"
-        SaveSetting(APP_NAME, "SYSTEM", RegKeyName, SetData.Press_SampleTime.ToString)
+        SaveSetting(APP_NAME, "SYSTEM", "PressSampleTime", SetData.Press_SampleTime.ToString)
     End Sub
 
 End Module
